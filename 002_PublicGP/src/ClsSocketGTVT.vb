@@ -70,7 +70,7 @@ Public Class ClsSocketGTVT
     Private EvnCommandResponse As SocketTransPackage.ClsBaseSocket.DeleCommandResponse
     Private EvnCommandTimeout As SocketTransPackage.ClsBaseSocket.DeleCommandTimeout
     Private EvnResponseInterval As SocketTransPackage.ClsBaseSocket.DeleReponseInterval
-    Private EvnResponseSNIMEI As SocketTransPackage.ClsBaseSocket.GDelegate0
+    Private EvnResponseSNIMEI As SocketTransPackage.ClsBaseSocket.DeleDeviceInfo
     Private EvnTrackerOffline As SocketTransPackage.ClsBaseSocket.DeleOffline
     Private EvnTrackerOnline As SocketTransPackage.ClsBaseSocket.DeleOnline
     Private EvnTransferData As SocketTransPackage.ClsBaseSocket.DeleTransferData

@@ -17,7 +17,7 @@ Public Class ContactsEditor
 
     Private Sub ContactsEditor_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        connMySQL = New MySqlConnection(conn)
+        connMySQL = New MySqlConnection(modServerMySQL.conn)
 
         DrawComboLineColors()
 

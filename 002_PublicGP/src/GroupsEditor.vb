@@ -13,7 +13,7 @@ Public Class GroupsEditor
     End Sub
 
     Private Sub GroupsEditor_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        connMySQL = New MySqlConnection(conn)
+        connMySQL = New MySqlConnection(modServerMySQL.conn)
         LoadGroups()
     End Sub
 

@@ -63,7 +63,7 @@ Public Class PoiEditor
     Private Sub PoiEditor_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' One connection serves every handler. Each handler opens it and closes it in Finally, so
         ' it is closed again before the next Open. It is disposed in FormClosing.
-        connMySQL = New MySqlConnection(conn)
+        connMySQL = New MySqlConnection(modServerMySQL.conn)
         Me.Cursor = Cursors.WaitCursor
         Call LoadPOI()
         Me.Cursor = Cursors.Default
@@ -206,7 +206,7 @@ Public Class PoiEditor
                         .AddRecipientTo("office@poi-support.example")
                         .SendMailPopup(My.Application.Info.ProductName & " " _
                         & My.Application.Info.Version.ToString _
-                        & " - poi picture change request from server:" & owner _
+                        & " - poi picture change request from server:" & modServerMySQL.owner _
                         , "ID: " & PGPsettings.ID _
                         & " -User:" & PGPsettings.UserName _
                         & " -POI:" & pointID)
@@ -216,7 +216,7 @@ Public Class PoiEditor
                     Try
                         Clipboard.SetText(My.Application.Info.ProductName & " " _
                                         & My.Application.Info.Version.ToString _
-                                        & " - display picture change request from server:" & owner _
+                                        & " - display picture change request from server:" & modServerMySQL.owner _
                                         & vbCrLf & "ID: " & PGPsettings.ID _
                                         & " -User:" & PGPsettings.UserName _
                                         & " -POI:" & pointID)

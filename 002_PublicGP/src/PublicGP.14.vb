@@ -518,4 +518,16 @@ Partial Public Class PublicGP
         tGPSupdate.Start()
     End Sub
 
+    ''' <summary>
+    ''' The thread procedure that GPSupdateServer starts for one unit. UpdateGPSData changes the
+    ''' overlays and the gauges, so it runs on the form's thread.
+    ''' </summary>
+    Private Sub p_GT(ByVal par As Object)
+        Try
+            Me.Invoke(New Action(Of sGPSupdateP)(AddressOf UpdateGPSData), par)
+        Catch ex As Exception
+            ExLogger("PublicGP_p_GT", Err, ex)
+        End Try
+    End Sub
+
 End Class

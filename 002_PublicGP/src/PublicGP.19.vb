@@ -303,7 +303,7 @@ Public Class GMapMarker_Central
         Try
             ' The image is centred on LocalPosition offset by (+10, +34). For example, a 20x20
             ' image at (100,100) is drawn at (100,124).
-            g.DrawImage(myImage, Me.LocalPosition.X + 10 - (myImage.Width / 2), Me.LocalPosition.Y + 34 - (myImage.Height / 2), myImage.Width, myImage.Height)
+            g.DrawImage(myImage, Me.LocalPosition.X + 10 - (myImage.Width \ 2), Me.LocalPosition.Y + 34 - (myImage.Height \ 2), myImage.Width, myImage.Height)
         Catch ex As Exception
 
         End Try

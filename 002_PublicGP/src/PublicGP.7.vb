@@ -246,7 +246,9 @@ Partial Public Class PublicGP
         End Try
 
         'mapRecenter
-        If Not boolMapKeepPosZ Then
+        ' Mono raises ValueChanged while the designer sets the range, before Load has made the
+        ' overlays.
+        If Not boolMapKeepPosZ AndAlso routes IsNot Nothing Then
             ' This runs outside the Try, so the map recenters even when the step failed. It is
             ' skipped while boolMapKeepPosZ is set.
             If PGPsettings.MapAutoupdateType = clsSettings.eMapAutoupdateType.byRoute Then
