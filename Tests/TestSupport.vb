@@ -73,9 +73,10 @@ Friend Module Db
 End Module
 
 ''' <summary>
-''' Answers, in order, the message boxes and input boxes that an action shows, and keeps the text
-''' of each. A message box takes the next DialogResult given (OK when none is left), an input box
-''' the next String (Nothing cancels it).
+''' Answers, in order, the message boxes, input boxes and file dialogs that an action shows, and
+''' keeps the text of each. A message box takes the next DialogResult given (OK when none is
+''' left), an input box the next String and a file dialog the next file name (Nothing cancels
+''' either).
 ''' </summary>
 Friend Class Dialogs
     Implements IDisposable
@@ -83,6 +84,7 @@ Friend Class Dialogs
     Public ReadOnly Texts As New List(Of String)
     Private ReadOnly m_Answers As Queue(Of Object)
     Private WithEvents m_Timer As New Timer With {.Interval = 20}
+    Private Const Hidden As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
 
     Public Sub New(ParamArray answers As Object())
         m_Answers = New Queue(Of Object)(answers)
@@ -96,8 +98,19 @@ Friend Class Dialogs
     Private Sub Answer(ByVal sender As Object, ByVal e As EventArgs) Handles m_Timer.Tick
         For Each frm As Form In Application.OpenForms.Cast(Of Form).ToArray()
             If Not frm.Modal OrElse Not frm.Visible Then Continue For
-            Dim text = frm.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-            If text IsNot Nothing Then
+            Dim text = frm.GetType.GetField("msgbox_text", Hidden)
+            Dim owner = frm.GetType.GetField("owner", Hidden)
+            If owner IsNot Nothing AndAlso TypeOf owner.GetValue(frm) Is FileDialog Then
+                Dim dlg = CType(owner.GetValue(frm), FileDialog)
+                Texts.Add(dlg.Title)
+                Dim file = CStr(NextAnswer())
+                If file Is Nothing Then
+                    CType(GetType(FileDialog).GetField("cancelButton", Hidden).GetValue(dlg), Button).PerformClick()
+                Else
+                    CType(GetType(FileDialog).GetField("fileNameComboBox", Hidden).GetValue(dlg), ComboBox).Text = file
+                    CType(GetType(FileDialog).GetField("openSaveButton", Hidden).GetValue(dlg), Button).PerformClick()
+                End If
+            ElseIf text IsNot Nothing Then
                 Texts.Add(CStr(text.GetValue(frm)))
                 Dim result = NextAnswer()
                 frm.DialogResult = If(result Is Nothing, DialogResult.OK, CType(result, DialogResult))
