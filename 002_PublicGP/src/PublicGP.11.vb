@@ -162,7 +162,7 @@ Partial Public Class PublicGP
                 Case ClsGTVTGPRSTransCommand.EnumGTVTGPRSCommand.Read_Authorization
                     paraValue = CType(CInt(cboCommandParameter.SelectedValue), ClsGTVTGPRSTransCommand.EnumButtonNo)
                 Case ClsGTVTGPRSTransCommand.EnumGTVTGPRSCommand.Read_Logged_Data
-                    paraValue = cboCommandParameter.SelectedValue
+                    paraValue = cboCommandParameter.SelectedIndex
                 Case Else
                     ' Any command without its own branch above is reported and not sent.
                     AddToGPRSinfo("Command not supported!")

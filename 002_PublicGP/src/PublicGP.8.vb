@@ -66,12 +66,13 @@ Partial Public Class PublicGP
                 Case ClsGTVTGPRSTransCommand.EnumGTVTGPRSCommand.Triggered_Alarms
                     Dim eTrackerType As PublicGP.TrackerType
                     ' The flag count comes from the device type combo, not from oParameter:
-                    ' Personal reads 3 digits, every other type reads 5.
+                    ' Personal reads 3 digits, every other type reads 5. Each digit is the position
+                    ' of the chosen entry in the value list, which runs from &H31 up.
                     eTrackerType = CType(cboDeviceType.SelectedItem, PublicGP.TrackerType)
                     If eTrackerType = PublicGP.TrackerType.Personal Then
-                        bGprsCmd = ClsGTVTGPRSTransCommand.TriggeredAlarms_GT(strID, CType(oParameter.ToString.Substring(0, 1), ClsGTVTGPRSTransCommand.EnumButtonAlarms), CType(oParameter.ToString.Substring(1, 1), ClsGTVTGPRSTransCommand.EnumButtonAlarms), CType(oParameter.ToString.Substring(2, 1), ClsGTVTGPRSTransCommand.EnumButtonAlarms))
+                        bGprsCmd = ClsGTVTGPRSTransCommand.TriggeredAlarms_GT(strID, CType(&H31 + CInt(oParameter.ToString.Substring(0, 1)), ClsGTVTGPRSTransCommand.EnumButtonAlarms), CType(&H31 + CInt(oParameter.ToString.Substring(1, 1)), ClsGTVTGPRSTransCommand.EnumButtonAlarms), CType(&H31 + CInt(oParameter.ToString.Substring(2, 1)), ClsGTVTGPRSTransCommand.EnumButtonAlarms))
                     Else
-                        bGprsCmd = ClsGTVTGPRSTransCommand.TriggeredAlarms_VT310(strID, CType(oParameter.ToString.Substring(0, 1), ClsGTVTGPRSTransCommand.EnumButtonAlarms), CType(oParameter.ToString.Substring(1, 1), ClsGTVTGPRSTransCommand.EnumButtonAlarms), CType(oParameter.ToString.Substring(2, 1), ClsGTVTGPRSTransCommand.EnumButtonAlarms), CType(oParameter.ToString.Substring(3, 1), ClsGTVTGPRSTransCommand.EnumButtonAlarms), CType(oParameter.ToString.Substring(4, 1), ClsGTVTGPRSTransCommand.EnumButtonAlarms))
+                        bGprsCmd = ClsGTVTGPRSTransCommand.TriggeredAlarms_VT310(strID, CType(&H31 + CInt(oParameter.ToString.Substring(0, 1)), ClsGTVTGPRSTransCommand.EnumButtonAlarms), CType(&H31 + CInt(oParameter.ToString.Substring(1, 1)), ClsGTVTGPRSTransCommand.EnumButtonAlarms), CType(&H31 + CInt(oParameter.ToString.Substring(2, 1)), ClsGTVTGPRSTransCommand.EnumButtonAlarms), CType(&H31 + CInt(oParameter.ToString.Substring(3, 1)), ClsGTVTGPRSTransCommand.EnumButtonAlarms), CType(&H31 + CInt(oParameter.ToString.Substring(4, 1)), ClsGTVTGPRSTransCommand.EnumButtonAlarms))
                     End If
 
                 Case ClsGTVTGPRSTransCommand.EnumGTVTGPRSCommand.Power_Down

@@ -49,7 +49,7 @@ Partial Public Class PublicGP
                     sEnDeDataStream = "Serial:" & sData.Split(",")(0) & " IMEI:" & sData.Split(",")(1) & " Firmware:" & sData.Split(",")(2)
                 Case ClsGTVTGPRSTransCommand.EnumGTVTGPRSCommand.Read_Interval
                     Dim sData As String = BitConverter.ToString(receiveBytes, 13, receiveBytes.Length - 17).Replace("-", "")
-                    sEnDeDataStream = "Interval is: " & CInt(sData) * 10 & "s"
+                    sEnDeDataStream = "Interval is: " & CInt("&H" & sData) * 10 & "s"
                 Case ClsGTVTGPRSTransCommand.EnumGTVTGPRSCommand.Read_Authorization
                     Dim sData As String = System.Text.Encoding.ASCII.GetString(receiveBytes, 13, receiveBytes.Length - 17)
                     Dim sSMSPhoneNmb As String = sData.Substring(0, 16)
@@ -78,7 +78,7 @@ Partial Public Class PublicGP
                     Dim iUnitID As Integer = CInt(sUnitID.Replace("-", ""))
 
 
-                    Dim iAlarm As Int16 = BitConverter.ToString(receiveBytes, 13, 1)
+                    Dim iAlarm As Int16 = receiveBytes(13)
                     AddToAlarms(iUnitID, iAlarm)
 
                     Dim sCommand As String = "&H" & BitConverter.ToString(receiveBytes, 13, 1)
@@ -136,7 +136,7 @@ Partial Public Class PublicGP
                     If Not CBool(sData.Substring(0, 2)) Then
                         sEnDeDataStream = "Failure!"
                     Else
-                        sEnDeDataStream = "Success! New interval:" & CInt(sData.Remove(0, 2))
+                        sEnDeDataStream = "Success! New interval:" & CInt("&H" & sData.Remove(0, 2))
                     End If
                     'received ACK for setting new interval
                 Case ClsGTVTGPRSTransCommand.EnumGTVTGPRSCommand.Login
@@ -145,7 +145,7 @@ Partial Public Class PublicGP
                     Dim bLoginConfirmed As Byte() = ClsGTVTGPRSTransCommand.LoginConfirmed(sOrigID, ClsGTVTGPRSTransCommand.EnumLoginFlag.Successed)
 
 
-                    SendMessageUDP(ep.Address.ToString, iLocalPort, bLoginConfirmed)
+                    client.Send(bLoginConfirmed, bLoginConfirmed.Length, ep)
                     SetStatusToID(CInt(sUnitID), Connection.eStatus.ONline, Date.Now.ToLocalTime())
 
                     sEnDeDataStream = "Login confirmed!"
@@ -182,11 +182,11 @@ Partial Public Class PublicGP
         Try
             For Each CurrentCommand As clsTrackerCommand In alTrackerCommands.ToArray()
                 If CurrentCommand.bSent Then
-                    If DateDiff(DateInterval.Minute, Date.Now, CurrentCommand.dtDate) > 10 Then
+                    If DateDiff(DateInterval.Minute, CurrentCommand.dtDate, Date.Now) > 10 Then
                         alTrackerCommands.Remove(CurrentCommand)
                     End If
                 Else
-                    If DateDiff(DateInterval.Minute, Date.Now, CurrentCommand.dtDate) > 60 Then
+                    If DateDiff(DateInterval.Minute, CurrentCommand.dtDate, Date.Now) > 60 Then
                         alTrackerCommands.Remove(CurrentCommand)
                     End If
                 End If
