@@ -415,6 +415,8 @@ Partial Public Class PublicGP
             Try
 
                 crTrackingLog.DataDefinition.RecordSelectionFormula = reportSelection
+                crTrackingLog.SetParameterValue("parReportTitle", "TRACKING LOG")
+                crTrackingLog.SetParameterValue("parReportSubtitle", "For contact: " & lblDisplayName.Text)
                 crTrackingLog.SetParameterValue("parTitle", "TRACKING LOG")
                 crTrackingLog.SetParameterValue("parSubtitle", "For contact: " & lblDisplayName.Text)
                 ' set the report source of the report viewer e.g. pass the report object to the report viewer.

@@ -143,9 +143,14 @@ Partial Public Class PublicGP
                 myTable.ApplyLogOnInfo(myTableLogonInfo)
             Next
 
+            sReportFormula = "{GPSlog1.UserID} = " & iActiveConnectionID & " AND {GPSlog1.DateAndTime} >= DATETIME(" & CDate(dtpFromDate.Value.Date & " " & dtpFromTime.Value.ToShortTimeString).ToUniversalTime.ToString("yyyy,MM,dd,HH,mm,ss") & _
+                ") AND {GPSlog1.DateAndTime} <= DATETIME(" & CDate(dtpToDate.Value.Date & " " & dtpToTime.Value.ToShortTimeString).ToUniversalTime.ToString("yyyy,MM,dd,HH,mm,ss") & ")"
+
             Try
+                rpBalance.DataDefinition.RecordSelectionFormula = sReportFormula
+
                 With rpBalance
-                    .SetParameterValue("parTitle", "SPEEDING LOG")
+                    .SetParameterValue("parTitle", "DETAILED REPORT")
                     .SetParameterValue("parSubtitle", "For contact: " & lblDisplayName.Text)
                 End With
 

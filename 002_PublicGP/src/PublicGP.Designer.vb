@@ -735,7 +735,6 @@ Partial Class PublicGP
         '
         Me.ToolStripSeparator27.Name = "ToolStripSeparator27"
         Me.ToolStripSeparator27.Size = New System.Drawing.Size(156, 6)
-        Me.ToolStripSeparator27.Visible = False
         '
         'ReportsToolStripMenuItem
         '
@@ -743,7 +742,6 @@ Partial Class PublicGP
         Me.ReportsToolStripMenuItem.Name = "ReportsToolStripMenuItem"
         Me.ReportsToolStripMenuItem.Size = New System.Drawing.Size(159, 22)
         Me.ReportsToolStripMenuItem.Text = "Reports"
-        Me.ReportsToolStripMenuItem.Visible = False
         '
         'mnuReportContactsList
         '
