@@ -188,7 +188,7 @@ Public Class ContactsEditor
         If cboGroups.SelectedIndex = 0 Then Exit Sub
         If lvwContacts.CheckedItems.Count = 0 Then Exit Sub
 
-        Select Case MsgBox("Remove all selected contacts from group: " & cboGroupEdit.Text & "?", MsgBoxStyle.Question + MsgBoxStyle.OkCancel + MsgBoxStyle.AbortRetryIgnore, "Contact remove from group")
+        Select Case MsgBox("Remove all selected contacts from group: " & cboGroups.Text & "?", MsgBoxStyle.Question + MsgBoxStyle.OkCancel + MsgBoxStyle.AbortRetryIgnore, "Contact remove from group")
             Case MsgBoxResult.Yes
                 Dim lvw As ListViewItem
                 For Each lvw In lvwContacts.CheckedItems

@@ -85,6 +85,8 @@ Partial Public Class PublicGP
     Private Sub ToolStripStatusNewConnReq_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripStatusNewConnReq.DoubleClick
         Dim frmConn As New ContactsEditor
         frmConn.ShowDialog()
+        LoadGroups()
+        LoadConnectionRequests()
     End Sub
 #End Region
 
