@@ -111,6 +111,7 @@ Partial Public Class PublicGP
         If sSelection.Length = 0 Then Exit Sub
         Cursor = Cursors.WaitCursor
         Try
+            IO.Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\LansaVik Co\PublicGP\Data")
             ' Each row is written as "L,<cID>,<time>,<lat>,<lng>", and the import splits on
             ' commas. Example: contact 7 at latitude "48,15" is written as
             ' "L,7,<time>,48.15,17.1".
@@ -165,10 +166,6 @@ Partial Public Class PublicGP
                     oContact = Nothing
                 Next
             End Using
-        Catch ex As IO.DirectoryNotFoundException
-            ' This only creates the data folder. The export that failed is not repeated, so the
-            ' user has to export again.
-            IO.Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\LansaVik Co\PublicGP\Data")
         Catch ex As Exception
             ExLogger("PublicGP_mnuExport_Click2", Err, ex)
         End Try
