@@ -85,6 +85,8 @@ Partial Public Class PublicGP
     Private Sub ToolStripStatusNewConnReq_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripStatusNewConnReq.DoubleClick
         Dim frmConn As New ContactsEditor
         frmConn.ShowDialog()
+        LoadGroups()
+        LoadConnectionRequests()
     End Sub
 #End Region
 
@@ -415,6 +417,8 @@ Partial Public Class PublicGP
             Try
 
                 crTrackingLog.DataDefinition.RecordSelectionFormula = reportSelection
+                crTrackingLog.SetParameterValue("parReportTitle", "TRACKING LOG")
+                crTrackingLog.SetParameterValue("parReportSubtitle", "For contact: " & lblDisplayName.Text)
                 crTrackingLog.SetParameterValue("parTitle", "TRACKING LOG")
                 crTrackingLog.SetParameterValue("parSubtitle", "For contact: " & lblDisplayName.Text)
                 ' set the report source of the report viewer e.g. pass the report object to the report viewer.
