@@ -29,6 +29,7 @@ Namespace GMap.NET.WindowsForms
         Public Event OnCurrentPositionChanged(ByVal point As PointLatLng)
         Public Event OnMapZoomChanged()
         Public Event OnMapTypeChanged(ByVal type As MapType)
+        Public Event OnMarkerClick(ByVal item As GMapMarker, ByVal e As MouseEventArgs)
 
         Public Sub New()
             SetStyle(ControlStyles.OptimizedDoubleBuffer Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.UserPaint Or ControlStyles.ResizeRedraw, True)
@@ -466,6 +467,15 @@ Namespace GMap.NET.WindowsForms
         Protected Overrides Sub OnMouseUp(ByVal e As MouseEventArgs)
             If e.Button = DragButton Then m_dragging = False
             MyBase.OnMouseUp(e)
+        End Sub
+
+        ''' <summary>
+        ''' A click on the marker under the mouse raises OnMarkerClick.
+        ''' </summary>
+        Protected Overrides Sub OnMouseClick(ByVal e As MouseEventArgs)
+            Dim item As GMapMarker = FindHoveredMarker()
+            If item IsNot Nothing Then RaiseEvent OnMarkerClick(item, e)
+            MyBase.OnMouseClick(e)
         End Sub
 
         Protected Overrides Sub OnMouseLeave(ByVal e As EventArgs)
