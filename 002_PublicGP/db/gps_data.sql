@@ -32,6 +32,12 @@ CREATE TABLE IF NOT EXISTS GPSusers (
   -- Connection.eDeviceType: 0 = Personal, 1 = Vehicle, 2 = Smartphone.
   DeviceType INT NOT NULL DEFAULT 0,
   DeviceIP VARCHAR(45) NOT NULL DEFAULT '',
+  -- Shown in the stats panel of the unit picked in the main window.
+  Company VARCHAR(100) NOT NULL DEFAULT '',
+  Address VARCHAR(255) NOT NULL DEFAULT '',
+  City VARCHAR(100) NOT NULL DEFAULT '',
+  Country VARCHAR(100) NOT NULL DEFAULT '',
+  DeviceSIM VARCHAR(30) NOT NULL DEFAULT '',
   PRIMARY KEY (ID),
   UNIQUE KEY UX_GPSusers_UserName (UserName)
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8mb4;

@@ -118,3 +118,7 @@ DROP TEMPORARY TABLE seed_track;
 INSERT INTO GPSalarms (DateAndTime, UserID, AlarmID) VALUES
   (@today + INTERVAL FLOOR(@sec * 0.800) SECOND, 1001, 17),
   (@today + INTERVAL FLOOR(@sec * 0.750) SECOND, 1002, 1);
+
+-- What the stats panel shows for the two units.
+UPDATE GPSusers SET Company = 'Northwind Deliveries', Address = '12 Egnatia Street', City = 'Thessaloniki', Country = 'Greece', DeviceSIM = '+30 690 0001001' WHERE ID = 1001;
+UPDATE GPSusers SET Company = 'Northwind Deliveries', Address = '3 Tsimiski Street', City = 'Thessaloniki', Country = 'Greece', DeviceSIM = '+30 690 0001002' WHERE ID = 1002;

@@ -61,12 +61,10 @@ Partial Public Class PublicGP
                                 _points.Add(New GMap.NET.PointLatLng(lat, lng)) 'new route
                             Loop
                             If _points.Count > 0 Then
-                                ' A present marker means the unit is already drawn, so par._route
-                                ' must be set too. The fetched points, newest first, go in front
-                                ' of its existing points, and the route's name becomes the newest
-                                ' timestamp. A new route is added to the routes overlay only when
-                                ' there is no marker yet.
-                                If par._marker Is Nothing Then
+                                ' The fetched points, newest first, go in front of the unit's
+                                ' route, and the route's name becomes the newest timestamp. A new
+                                ' route is added to the routes overlay only when there is none yet.
+                                If par._route Is Nothing Then
                                     Dim r As New GMap.NET.WindowsForms.GMapRoute(_points, sName)
                                     r.Stroke = New Pen(par._conn.Color)
                                     r.Stroke.Width = 3
@@ -378,9 +376,8 @@ Partial Public Class PublicGP
                                 _points.Add(New GMap.NET.PointLatLng(lat, lng)) 'new route
                             Loop
                             If _points.Count > 0 Then
-                                ' An existing marker requires par._route, which gets the new
-                                ' points prepended.
-                                If par._marker Is Nothing Then
+                                ' An existing route gets the new points prepended.
+                                If par._route Is Nothing Then
                                     Dim r As New GMap.NET.WindowsForms.GMapRoute(_points, sName)
                                     r.Stroke = New Pen(par._conn.Color)
                                     r.Stroke.Width = 3

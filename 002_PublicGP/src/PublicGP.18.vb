@@ -140,6 +140,7 @@ Partial Public Class PublicGP
 #End Region
 
     Private Sub myCtrl_ConnectionDoubleClick(ByVal id As Integer)
+        SetActiveConnection(id)
         For Each mMark As GMapMarker In markers.Markers
             If mMark.Tag = id Then
                 GMapControl1.Position = mMark.Position

@@ -171,7 +171,7 @@ Partial Public Class PublicGP
                 GpSsignal1.Level = nHDOP
                 GsMsignal1.Level = CSQ
                 With Sensors1
-                    .SOS = StateOut2
+                    .SOS = StateOut1
                     .Engine = StateOut2
                     .AD3 = AD3
                     .AD4 = AD4
@@ -233,14 +233,14 @@ Partial Public Class PublicGP
             ' and Value 1 gives Points(4). Index errors are caught and logged below.
             myTrack.myMarker.Position = myTrack.myRoute.Points(myTrack.myRoute.LocalPoints.Count - TrackBarPlayer.Value)
 
+            'Time, Altitude, and Speed
+            PlayerPerformStep()
+
             'auto bearing
             If chkPlayerBearing.Checked Then
                 ' Bearing is applied only when the stored heading is numeric.
                 If IsNumeric(lblPlayerHeading.Tag) Then GMapControl1.Bearing = lblPlayerHeading.Tag
             End If
-
-            'Time, Altitude, and Speed
-            PlayerPerformStep()
         Catch ex As Exception
             ExLogger("PublicGP_TrackBarPlayer_ValueChanged", Err, ex)
         End Try
@@ -312,8 +312,8 @@ Partial Public Class PublicGP
         End If
     End Sub
     Private Sub TrackBarPlaySpeed_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrackBarPlaySpeed.Scroll
-        ' Speed 5 gives a 1500 ms tick while playing.
-        tPlayer.Interval = TrackBarPlaySpeed.Value * 300
+        ' The same step as btnPlayerPlay: speed 5 gives a 1000 ms tick while playing.
+        tPlayer.Interval = TrackBarPlaySpeed.Value * 200
     End Sub
     Private Sub chkPlayerBearing_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkPlayerBearing.CheckedChanged
         ' Bearing 0 turns the map back to north-up.
