@@ -205,6 +205,20 @@ Public Class TrackingTests
     End Sub
 
     <Fact>
+    Public Sub TheRefreshButtonStoresTheAddressOfThePickedUnitsLatestReport()
+        Db.Scalar("UPDATE GPSusers SET DeviceIP='127.0.0.2' WHERE ID=1002")
+        Using frm = Db.OpenMainWindow()
+            ShowStats(frm, frm.TabPage3)
+            frm.mnuLocate.PerformClick()
+            DoubleClick(Tile(frm, 1002))
+            frm.btnIPrefresh.PerformClick()
+            Assert.Equal("127.0.0.1", Db.Scalar("SELECT DeviceIP FROM GPSusers WHERE ID=1002"))
+            Assert.False(frm.btnIPrefresh.Visible)
+            frm.Close()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ThePlayerStepsThroughThePeriodAndDrivesTheGauges()
         Using frm = Db.OpenMainWindow()
             frm.mnuServerStart.PerformClick()
