@@ -383,8 +383,18 @@ Partial Public Class PublicGP
     '-----------Map
     Private Sub GMapControl1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles GMapControl1.MouseDown
         If e.Button = Windows.Forms.MouseButtons.Right Then
-            ' A right click moves the current marker to the clicked map point.
+            ' A right click moves the current marker to the clicked map point. Its Tag takes the
+            ' position of the marker clicked on, if any (not the cross), which the right-click
+            ' menu's remove and position items read.
             currentMarker.Position = GMapControl1.FromLocalToLatLng(e.X, e.Y)
+            currentMarker.Tag = Nothing
+            For Each overlay As GMapOverlay In GMapControl1.Overlays
+                For Each mMark As GMapMarker In overlay.Markers
+                    Dim area As New Rectangle(mMark.LocalPosition, mMark.Size)
+                    area.Inflate(4, 4)
+                    If mMark IsNot centralMarker AndAlso area.Contains(e.Location) Then currentMarker.Tag = mMark.Position
+                Next
+            Next
         End If
     End Sub
     Private Sub GMapControl1_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles GMapControl1.MouseEnter
