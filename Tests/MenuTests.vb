@@ -43,6 +43,31 @@ Public Class MenuTests
     End Sub
 
     <Fact>
+    Public Sub MapTypeAndModeAreKeptForTheNextStart()
+        Try
+            Using frm = Db.OpenMainWindow()
+                frm.cboMapType.SelectedItem = "OpenStreetMap"
+                frm.cboMapMode.SelectedIndex = 2
+                GetType(ComboBox).GetMethod("OnDropDownClosed", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.cboMapMode, {EventArgs.Empty})
+                frm.Close()
+            End Using
+            GMap.NET.GMaps.Instance.Mode = GMap.NET.AccessMode.ServerAndCache
+            Using frm = Db.OpenMainWindow()
+                Assert.Equal(GMap.NET.MapType.OpenStreetMap, frm.GMapControl1.MapType)
+                Assert.Equal("Cache only", frm.cboMapMode.Text)
+                Assert.Equal(GMap.NET.AccessMode.CacheOnly, GMap.NET.GMaps.Instance.Mode)
+                frm.Close()
+            End Using
+        Finally
+            With New PublicGP.clsSettings
+                .MapType = PublicGP.clsSettings.eMapType.GoogleMap
+                .MapMode = PublicGP.clsSettings.eMapMode.Server_Cache
+            End With
+            GMap.NET.GMaps.Instance.Mode = GMap.NET.AccessMode.ServerAndCache
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ViewPanelItemOpensItsPanelInTheMenuPanel()
         Using frm = Db.OpenMainWindow()
             frm.mnuMainMenuPanel.PerformClick()
@@ -123,10 +148,17 @@ Public Class MenuTests
 
     <Fact>
     Public Sub LogoutIsSignedAndReturnsToTheLogIn()
+        Db.Scalar("UPDATE GPSsettings SET UpdateTimer=1 WHERE UserID=1")
         Using frm = Db.OpenMainWindow()
+            frm.mnuServerStart.PerformClick()
             frm.mnuLogout.PerformClick()
             Assert.False(frm.Visible)
         End Using
+        ' Tracking ends with the window: no tick of it comes after the logout.
+        Dim until = Date.Now.AddSeconds(1.5)
+        While Date.Now < until
+            Application.DoEvents()
+        End While
         Assert.Equal("1:6", Db.Scalar("SELECT GROUP_CONCAT(UserID, ':', StatusID) FROM GPSsigning"))
         Dim login = Application.OpenForms.OfType(Of PublicGP.LoginForm1).Single
         Assert.True(login.Visible)

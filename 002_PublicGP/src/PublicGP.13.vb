@@ -52,6 +52,8 @@ Partial Public Class PublicGP
         Me.Cursor = Cursors.AppStarting
         'force stop DOservice
         boolDOservice = False
+        ' Automatic tracking ends with the window.
+        tGPSupdate.Stop()
         NotifyIcon1.Visible = False
 
         'close any public datatable

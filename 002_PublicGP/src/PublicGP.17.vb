@@ -117,12 +117,15 @@ Partial Public Class PublicGP
         ' This sits outside the Try, so the zoom label is refreshed even when setting the
         ' provider fails.
         lblMapZoom.Text = TrackBarZoom.Value
+        ' Kept for the next start, which LoadSettingsLocal reads.
+        PGPsettings.MapType = cboMapType.SelectedIndex
     End Sub
 
     Private Sub cboMapMode_DropDownClosed(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboMapMode.DropDownClosed
         ' The list index is cast straight to AccessMode, so the dropdown items must stay in
         ' the same order as that enum.
         GMap.NET.GMaps.Instance.Mode = CType(cboMapMode.SelectedIndex, GMap.NET.AccessMode)
+        PGPsettings.MapMode = cboMapMode.SelectedIndex
 
         ' Index 0 clears the cache menu check, and every other mode sets it.
         If cboMapMode.SelectedIndex = 0 Then

@@ -121,6 +121,7 @@ Partial Public Class PublicGP
     Private Sub LoadSettingsLocal()
         cboMapType.SelectedIndex = PGPsettings.MapType
         cboMapMode.SelectedIndex = PGPsettings.MapMode
+        GMap.NET.GMaps.Instance.Mode = CType(PGPsettings.MapMode, GMap.NET.AccessMode)
         mnuViewCentralMarker.Checked = PGPsettings.ViewCentralMarker
         mnuMainMenuPanel.Checked = PGPsettings.ViewMenuPanel
         mnuStatsPanel.Checked = PGPsettings.ViewStatsPanel
