@@ -155,10 +155,7 @@ Public Class MenuTests
             Assert.False(frm.Visible)
         End Using
         ' Tracking ends with the window: no tick of it comes after the logout.
-        Dim until = Date.Now.AddSeconds(1.5)
-        While Date.Now < until
-            Application.DoEvents()
-        End While
+        Pump(Function() False, 1500)
         Assert.Equal("1:6", Db.Scalar("SELECT GROUP_CONCAT(UserID, ':', StatusID) FROM GPSsigning"))
         Dim login = Application.OpenForms.OfType(Of PublicGP.LoginForm1).Single
         Assert.True(login.Visible)

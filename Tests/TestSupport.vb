@@ -72,6 +72,21 @@ Friend Module Db
     End Function
 End Module
 
+Friend Module Ui
+    ''' <summary>
+    ''' Runs the message loop (timers, Invoke) until done holds or the time is up, and says
+    ''' whether done holds.
+    ''' </summary>
+    Public Function Pump(ByVal done As Func(Of Boolean), Optional ByVal ms As Integer = 5000) As Boolean
+        Dim until = Date.Now.AddMilliseconds(ms)
+        While Not done() AndAlso Date.Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+        Return done()
+    End Function
+End Module
+
 ''' <summary>
 ''' Answers, in order, the message boxes, input boxes and file dialogs that an action shows, and
 ''' keeps the text of each. A message box takes the next DialogResult given (OK when none is

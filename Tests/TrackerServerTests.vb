@@ -38,15 +38,6 @@ Public Class TrackerServerTests
 
 #Region "Helpers"
 
-    Private Shared Function Pump(ByVal done As Func(Of Boolean), Optional ByVal ms As Integer = 5000) As Boolean
-        Dim until = Date.Now.AddMilliseconds(ms)
-        While Not done() AndAlso Date.Now < until
-            Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        End While
-        Return done()
-    End Function
-
     ''' <summary>
     ''' Whether a socket listens on the program's port: the listener thread binds it a moment after
     ''' "receive" is ticked, and lets it go a moment after it is unticked.

@@ -27,19 +27,6 @@ Public Class TrackingTests
         Return String.Join(" ", Overlay(frm, "routes").Routes.Select(Function(r) r.Tag & ":" & r.Points.Count & "@" & Overlay(frm, "markers").Markers.Single(Function(m) Equals(m.Tag, r.Tag)).Position.Lat).OrderBy(Function(s) s))
     End Function
 
-    ''' <summary>
-    ''' Runs the message loop (timers, Invoke) until the condition holds or the time is up.
-    ''' </summary>
-    Private Shared Function Pump(ByVal seconds As Double, Optional ByVal condition As Func(Of Boolean) = Nothing) As Boolean
-        Dim deadline As Date = Date.Now.AddSeconds(seconds)
-        Do
-            Application.DoEvents()
-            If condition IsNot Nothing AndAlso condition() Then Return True
-            Threading.Thread.Sleep(20)
-        Loop While Date.Now < deadline
-        Return False
-    End Function
-
     Private Shared Function Tile(ByVal frm As PublicGP.PublicGP, ByVal id As Integer) As Connection
         Return frm.panConnections.Controls.OfType(Of Connection).Single(Function(c) c.cID = id)
     End Function
@@ -78,13 +65,13 @@ Public Class TrackingTests
             Assert.Equal("1001:5@40.6045 1002:4@40.627", Drawn(frm))
 
             Db.Scalar("INSERT INTO GPSlog (DateAndTime, UserID, Position_Latitude, Position_Longitude, Raw) VALUES (UTC_TIMESTAMP(), 1001, 40.6, 22.98, 'new')")
-            Assert.True(Pump(10, Function() Drawn(frm) = "1001:6@40.6 1002:4@40.627"), Drawn(frm))
-            Pump(2.5)
+            Assert.True(Pump(Function() Drawn(frm) = "1001:6@40.6 1002:4@40.627", 10000), Drawn(frm))
+            Pump(Function() False, 2500)
             Assert.Equal("1001:6@40.6 1002:4@40.627", Drawn(frm))
 
             frm.mnuServerStop.PerformClick()
             Db.Scalar("INSERT INTO GPSlog (DateAndTime, UserID, Position_Latitude, Position_Longitude, Raw) VALUES (UTC_TIMESTAMP(), 1002, 40.7, 22.9, 'new')")
-            Pump(2.5)
+            Pump(Function() False, 2500)
             Assert.Equal("1001:6@40.6 1002:4@40.627", Drawn(frm))
             frm.Close()
         End Using
@@ -97,8 +84,8 @@ Public Class TrackingTests
             frm.mnuServerStart.PerformClick()
             Dim routes = Overlay(frm, "routes").Routes
             Db.Scalar("INSERT INTO GPSlog (DateAndTime, UserID, Position_Latitude, Position_Longitude, Raw) VALUES (UTC_TIMESTAMP(), 1001, 40.6, 22.98, 'new')")
-            Assert.True(Pump(10, Function() routes.Sum(Function(r) r.Points.Count) > 9))
-            Pump(2.5)
+            Assert.True(Pump(Function() routes.Sum(Function(r) r.Points.Count) > 9, 10000))
+            Pump(Function() False, 2500)
             Assert.Equal({"1001:6", "1002:4"}, routes.Select(Function(r) r.Tag & ":" & r.Points.Count).OrderBy(Function(t) t))
             Assert.Empty(Overlay(frm, "markers").Markers)
             frm.mnuServerStop.PerformClick()
@@ -129,7 +116,7 @@ Public Class TrackingTests
                     Dim count As Integer = route.Points.Count
                     Assert.Equal(40.62, marker.Position.Lat)
                     add(52, 40.63)
-                    Assert.True(Pump(10, Function() route.Points.Count = count + 1 AndAlso marker.Position.Lat = 40.63))
+                    Assert.True(Pump(Function() route.Points.Count = count + 1 AndAlso marker.Position.Lat = 40.63, 10000))
                     frm.mnuServerStop.PerformClick()
                     frm.Close()
                 End Using
@@ -244,7 +231,7 @@ Public Class TrackingTests
             frm.TrackBarPlaySpeed.Value = 1
             GetType(TrackBar).GetMethod("OnScroll", Hidden).Invoke(frm.TrackBarPlaySpeed, {EventArgs.Empty})
             Assert.Equal(200, frm.tPlayer.Interval)
-            Assert.True(Pump(5, Function() frm.TrackBarPlayer.Value = 5))
+            Assert.True(Pump(Function() frm.TrackBarPlayer.Value = 5, 5000))
             Assert.Equal(LogTime("SELECT MAX(DateAndTime) FROM GPSlog WHERE UserID=1001"), frm.lblPlayerDateTime.Text)
             frm.btnPlayerStop.PerformClick()
             Assert.False(frm.tPlayer.Enabled)

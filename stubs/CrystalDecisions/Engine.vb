@@ -76,9 +76,9 @@ Namespace CrystalDecisions.CrystalReports.Engine
                                    .Select(Function(p) New ParameterFieldDefinition(p.Name.Substring("Parameter_".Length))).ToList()
             Dim sections = properties.Where(Function(p) Regex.IsMatch(p.Name, "^Section\d+$")) _
                                      .Select(Function(p) New Section(p.Name)).ToList()
-            _database = New Database(New Tables(New List(Of Table) From {New Table("Table1")}))
-            _dataDefinition = New DataDefinition(New ParameterFieldDefinitions(fields))
-            _reportDefinition = New ReportDefinition(New Sections(sections))
+            _database = New Database(New ReadOnlyCollection(Of Table)(New List(Of Table) From {New Table("Table1")}))
+            _dataDefinition = New DataDefinition(New ReadOnlyCollection(Of ParameterFieldDefinition)(fields))
+            _reportDefinition = New ReportDefinition(New ReadOnlyCollection(Of Section)(sections))
         End Sub
     End Class
 
@@ -97,18 +97,10 @@ Namespace CrystalDecisions.CrystalReports.Engine
     End Class
 
     Public Class Database
-        Public ReadOnly Property Tables As Tables
+        Public ReadOnly Property Tables As ReadOnlyCollection(Of Table)
 
-        Friend Sub New(tables As Tables)
+        Friend Sub New(tables As ReadOnlyCollection(Of Table))
             Me.Tables = tables
-        End Sub
-    End Class
-
-    Public Class Tables
-        Inherits ReadOnlyCollection(Of Table)
-
-        Friend Sub New(list As IList(Of Table))
-            MyBase.New(list)
         End Sub
     End Class
 
@@ -128,18 +120,10 @@ Namespace CrystalDecisions.CrystalReports.Engine
 
     Public Class DataDefinition
         Public Property RecordSelectionFormula As String = ""
-        Public ReadOnly Property ParameterFields As ParameterFieldDefinitions
+        Public ReadOnly Property ParameterFields As ReadOnlyCollection(Of ParameterFieldDefinition)
 
-        Friend Sub New(parameterFields As ParameterFieldDefinitions)
+        Friend Sub New(parameterFields As ReadOnlyCollection(Of ParameterFieldDefinition))
             Me.ParameterFields = parameterFields
-        End Sub
-    End Class
-
-    Public Class ParameterFieldDefinitions
-        Inherits ReadOnlyCollection(Of ParameterFieldDefinition)
-
-        Friend Sub New(list As IList(Of ParameterFieldDefinition))
-            MyBase.New(list)
         End Sub
     End Class
 
@@ -161,18 +145,10 @@ Namespace CrystalDecisions.CrystalReports.Engine
     End Class
 
     Public Class ReportDefinition
-        Public ReadOnly Property Sections As Sections
+        Public ReadOnly Property Sections As ReadOnlyCollection(Of Section)
 
-        Friend Sub New(sections As Sections)
+        Friend Sub New(sections As ReadOnlyCollection(Of Section))
             Me.Sections = sections
-        End Sub
-    End Class
-
-    Public Class Sections
-        Inherits ReadOnlyCollection(Of Section)
-
-        Friend Sub New(list As IList(Of Section))
-            MyBase.New(list)
         End Sub
     End Class
 

@@ -24,12 +24,10 @@ Namespace GMap.NET.WindowsForms.Markers
     ''' The same pin in green.
     ''' </summary>
     Public Class GMapMarkerGoogleGreen
-        Inherits GMapMarker
+        Inherits GMapMarkerGoogleRed
 
         Public Sub New(ByVal p As PointLatLng)
             MyBase.New(p)
-            Size = New Size(20, 34)
-            Offset = New Point(-10, -34)
         End Sub
 
         Public Overrides Sub OnRender(ByVal g As Graphics)

@@ -20,9 +20,9 @@ Namespace GMap.NET.WindowsForms
         Public Sub New(ByVal control As GMapControl, ByVal id As String)
             Me.Control = control
             Me.Id = id
-            AddHandler Markers.CollectionChanged, AddressOf Markers_CollectionChanged
-            AddHandler Routes.CollectionChanged, AddressOf Routes_CollectionChanged
-            AddHandler Polygons.CollectionChanged, AddressOf Polygons_CollectionChanged
+            AddHandler Markers.CollectionChanged, AddressOf Items_CollectionChanged
+            AddHandler Routes.CollectionChanged, AddressOf Items_CollectionChanged
+            AddHandler Polygons.CollectionChanged, AddressOf Items_CollectionChanged
         End Sub
 
         Public Property IsVisibile As Boolean
@@ -44,43 +44,19 @@ Namespace GMap.NET.WindowsForms
             End Set
         End Property
 
-        Private Sub Markers_CollectionChanged(ByVal sender As Object, ByVal e As NotifyCollectionChangedEventArgs)
+        ''' <summary>
+        ''' A marker, route or polygon added to one of the lists belongs to this overlay; a removed
+        ''' one no longer does.
+        ''' </summary>
+        Private Sub Items_CollectionChanged(ByVal sender As Object, ByVal e As NotifyCollectionChangedEventArgs)
             If e.OldItems IsNot Nothing Then
-                For Each m As GMapMarker In e.OldItems
-                    If m IsNot Nothing AndAlso m.Overlay Is Me Then m.Overlay = Nothing
+                For Each item As Object In e.OldItems
+                    If item IsNot Nothing AndAlso item.Overlay Is Me Then item.Overlay = Nothing
                 Next
             End If
             If e.NewItems IsNot Nothing Then
-                For Each m As GMapMarker In e.NewItems
-                    If m IsNot Nothing Then m.Overlay = Me
-                Next
-            End If
-            Repaint()
-        End Sub
-
-        Private Sub Routes_CollectionChanged(ByVal sender As Object, ByVal e As NotifyCollectionChangedEventArgs)
-            If e.OldItems IsNot Nothing Then
-                For Each r As GMapRoute In e.OldItems
-                    If r IsNot Nothing AndAlso r.Overlay Is Me Then r.Overlay = Nothing
-                Next
-            End If
-            If e.NewItems IsNot Nothing Then
-                For Each r As GMapRoute In e.NewItems
-                    If r IsNot Nothing Then r.Overlay = Me
-                Next
-            End If
-            Repaint()
-        End Sub
-
-        Private Sub Polygons_CollectionChanged(ByVal sender As Object, ByVal e As NotifyCollectionChangedEventArgs)
-            If e.OldItems IsNot Nothing Then
-                For Each p As GMapPolygon In e.OldItems
-                    If p IsNot Nothing AndAlso p.Overlay Is Me Then p.Overlay = Nothing
-                Next
-            End If
-            If e.NewItems IsNot Nothing Then
-                For Each p As GMapPolygon In e.NewItems
-                    If p IsNot Nothing Then p.Overlay = Me
+                For Each item As Object In e.NewItems
+                    If item IsNot Nothing Then item.Overlay = Me
                 Next
             End If
             Repaint()
