@@ -186,29 +186,17 @@ Namespace GMap.NET.WindowsForms
     End Class
 
     ''' <summary>
-    ''' A closed area drawn with Fill and outlined with Stroke. LocalPoints follows Points as for
-    ''' GMapRoute.
+    ''' A closed area drawn with Fill and outlined with Stroke.
     ''' </summary>
     Public Class GMapPolygon
-        Inherits MapRoute
+        Inherits GMapRoute
 
-        Private ReadOnly m_localPoints As New List(Of Point)
-
-        Public Property Tag As Object
-        Public Property Stroke As Pen = New Pen(Color.FromArgb(160, Color.MidnightBlue), 2)
         Public Property Fill As Brush = New SolidBrush(Color.FromArgb(40, Color.MidnightBlue))
-        Public Property Overlay As GMapOverlay
 
         Public Sub New(ByVal points As List(Of PointLatLng), ByVal name As String)
             MyBase.New(points, name)
+            Stroke = New Pen(Color.FromArgb(160, Color.MidnightBlue), 2)
         End Sub
-
-        Public ReadOnly Property LocalPoints As List(Of Point)
-            Get
-                GMapControl.FillLocalPoints(If(Overlay Is Nothing, Nothing, Overlay.Control), Points, m_localPoints)
-                Return m_localPoints
-            End Get
-        End Property
     End Class
 
 End Namespace
