@@ -147,6 +147,21 @@ Public Class MenuTests
     End Sub
 
     <Fact>
+    Public Sub PrintPreviewsThePageThatGraphicPrintDraws()
+        Using frm = Db.OpenMainWindow(), dlg As New Dialogs
+            frm.mnuPrint.PerformClick()
+            Dim doc = dlg.Previews.Single.Document
+            doc.PrintController = New Printing.PreviewPrintController
+            doc.Print()
+            Dim page = CType(CType(doc.PrintController, Printing.PreviewPrintController).GetPreviewPageInfo.Single.Image, Bitmap)
+            ' The map's plain background, turned and drawn at (20, 20) of the page.
+            Assert.Equal(Color.FromArgb(242, 239, 233).ToArgb, page.GetPixel(60, 60).ToArgb)
+            Assert.Equal(Color.White.ToArgb, page.GetPixel(10, 10).ToArgb)
+            frm.Close()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub LogoutIsSignedAndReturnsToTheLogIn()
         Db.Scalar("UPDATE GPSsettings SET UpdateTimer=1 WHERE UserID=1")
         Using frm = Db.OpenMainWindow()

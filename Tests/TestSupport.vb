@@ -97,6 +97,10 @@ Friend Class Dialogs
     Implements IDisposable
 
     Public ReadOnly Texts As New List(Of String)
+    ''' <summary>
+    ''' The print previews shown, closed at once.
+    ''' </summary>
+    Public ReadOnly Previews As New List(Of PrintPreviewDialog)
     Private ReadOnly m_Answers As Queue(Of Object)
     Private WithEvents m_Timer As New Timer With {.Interval = 20}
     Private Const Hidden As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
@@ -113,6 +117,11 @@ Friend Class Dialogs
     Private Sub Answer(ByVal sender As Object, ByVal e As EventArgs) Handles m_Timer.Tick
         For Each frm As Form In Application.OpenForms.Cast(Of Form).ToArray()
             If Not frm.Modal OrElse Not frm.Visible Then Continue For
+            If TypeOf frm Is PrintPreviewDialog Then
+                Previews.Add(CType(frm, PrintPreviewDialog))
+                frm.Close()
+                Continue For
+            End If
             Dim text = frm.GetType.GetField("msgbox_text", Hidden)
             Dim owner = frm.GetType.GetField("owner", Hidden)
             If owner IsNot Nothing AndAlso TypeOf owner.GetValue(frm) Is FileDialog Then
