@@ -82,7 +82,7 @@ Partial Public Class PublicGP
 #End Region
 
 #Region "Double click on status"
-    Private Sub ToolStripStatusNewConnReq_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripStatusNewConnReq.DoubleClick
+    Private Sub ToolStripStatusNewConnReq_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripStatusNewConnReq.DoubleClick, mnuContactsEditor.Click
         Dim frmConn As New ContactsEditor
         frmConn.ShowDialog()
         LoadGroups()

@@ -167,15 +167,6 @@ Partial Public Class PublicGP
         Next
     End Sub
 
-    Private Sub mnuContactsEditor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuContactsEditor.Click
-        Dim frmConn As New ContactsEditor
-        frmConn.ShowDialog()
-        Cursor = Cursors.WaitCursor
-        LoadConnections(cboGroups.Text)
-        LoadConnectionRequests()
-        Cursor = Cursors.Default
-    End Sub
-
     Private Sub mnuGroupsEditor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuGroupsEditor.Click
         Dim frmGroups As New GroupsEditor
         frmGroups.ShowDialog()
