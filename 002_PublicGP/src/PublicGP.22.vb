@@ -221,7 +221,12 @@ Partial Public Class PublicGP
     ''' LoadSettingsWeb).
     ''' </summary>
     Private Sub mnuVisitWeb_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuVisitWeb.Click, mnuSubscribe.Click, mnuOptions.Click
-        Process.Start(weburl)
+        Try
+            Process.Start(weburl)
+        Catch ex As Exception
+            ExLogger("PublicGP_mnuVisitWeb_Click", Err, ex)
+            MsgBox("Can't open " & weburl & " in the browser.", MsgBoxStyle.Exclamation, "PublicGP")
+        End Try
     End Sub
 #End Region
 
