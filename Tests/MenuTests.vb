@@ -178,6 +178,27 @@ Public Class MenuTests
     End Sub
 
     <Fact>
+    Public Sub VisitWebOpensTheWebAddressInTheBrowser()
+        ' The browser that xdg-open is told of writes down the address it is handed.
+        Dim browser = IO.Path.Combine(IO.Path.GetTempPath(), "publicgp-browser.sh")
+        Dim opened = browser & ".txt"
+        IO.File.Delete(opened)
+        IO.File.WriteAllText(browser, "#!/bin/sh" & vbLf & "echo ""$1"" > " & opened & vbLf)
+        Process.Start("chmod", "+x " & browser).WaitForExit()
+        Environment.SetEnvironmentVariable("BROWSER", browser)
+        Try
+            Using frm = Db.OpenMainWindow(), dlg As New Dialogs()
+                frm.mnuVisitWeb.PerformClick()
+                Assert.True(Pump(Function() IO.File.Exists(opened) AndAlso New IO.FileInfo(opened).Length > 0))
+                frm.Close()
+            End Using
+        Finally
+            Environment.SetEnvironmentVariable("BROWSER", Nothing)
+        End Try
+        Assert.Equal(PublicGP.weburl, IO.File.ReadAllText(opened).Trim())
+    End Sub
+
+    <Fact>
     Public Sub GotoPointMovesTheMap()
         Using frm = Db.OpenMainWindow()
             frm.mnuMap.PerformClick()

@@ -222,7 +222,8 @@ Partial Public Class PublicGP
     ''' </summary>
     Private Sub mnuVisitWeb_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuVisitWeb.Click, mnuSubscribe.Click, mnuOptions.Click
         Try
-            Process.Start(weburl)
+            ' Mono's shell execute never runs its xdg-open handler for a web address: run it here.
+            If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start("xdg-open", weburl) Else Process.Start(weburl)
         Catch ex As Exception
             ExLogger("PublicGP_mnuVisitWeb_Click", Err, ex)
             MsgBox("Can't open " & weburl & " in the browser.", MsgBoxStyle.Exclamation, "PublicGP")
