@@ -5,8 +5,9 @@ Partial Public Class PublicGP
     ' A click toggles the check; CheckedChanged shows or hides the cross or the panel and keeps
     ' the choice in the settings. The designer checks these items before Load has made the
     ' overlays and read the settings, so that first change is passed over.
-    Private Sub mnuViewCentralMarker_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuViewCentralMarker.Click
-        mnuViewCentralMarker.Checked = Not mnuViewCentralMarker.Checked
+    Private Sub mnuView_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuViewCentralMarker.Click, mnuMainMenuPanel.Click, mnuStatsPanel.Click
+        Dim item As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
+        item.Checked = Not item.Checked
     End Sub
 
     Private Sub mnuViewCentralMarker_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuViewCentralMarker.CheckedChanged
@@ -16,18 +17,10 @@ Partial Public Class PublicGP
         If mnuViewCentralMarker.Checked Then objects.Markers.Add(centralMarker)
     End Sub
 
-    Private Sub mnuMainMenuPanel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMainMenuPanel.Click
-        mnuMainMenuPanel.Checked = Not mnuMainMenuPanel.Checked
-    End Sub
-
     Private Sub mnuMainMenuPanel_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMainMenuPanel.CheckedChanged
         If objects Is Nothing Then Exit Sub
         PGPsettings.ViewMenuPanel = mnuMainMenuPanel.Checked
         panelMenu.Visible = mnuMainMenuPanel.Checked
-    End Sub
-
-    Private Sub mnuStatsPanel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuStatsPanel.Click
-        mnuStatsPanel.Checked = Not mnuStatsPanel.Checked
     End Sub
 
     Private Sub mnuStatsPanel_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuStatsPanel.CheckedChanged
