@@ -109,13 +109,15 @@ Public Class MenuTests
             frm.txtGotoPlace.Text = "40.6,22.6"
             frm.btnGotoFind.PerformClick()
             frm.mnuCacheGeocoding.PerformClick()
-            Assert.Equal(1, GMap.NET.GMaps.Instance.CacheCount)
             frm.mnuCacheExport.PerformClick()
+            Dim exported = IO.File.ReadAllLines(file)
+            Assert.Contains("40.5,22.5", Assert.Single(exported))
             frm.mnuCacheClear.PerformClick()
-            Assert.Equal(0, GMap.NET.GMaps.Instance.CacheCount)
+            Assert.Equal("1 cache entries cleared.", dlg.Texts.Last)
             frm.mnuCacheImport.PerformClick()
-            Assert.Equal(1, GMap.NET.GMaps.Instance.CacheCount)
             Assert.Equal("Complete!", dlg.Texts.Last)
+            frm.mnuCacheClear.PerformClick()
+            Assert.Equal("1 cache entries cleared.", dlg.Texts.Last)
             frm.Close()
         End Using
     End Sub
@@ -147,17 +149,33 @@ Public Class MenuTests
     End Sub
 
     <Fact>
-    Public Sub PrintPreviewsThePageThatGraphicPrintDraws()
+    Public Sub PrintSendsThePictureOfTheMapToThePrinter()
+        ' CUPS-PDF, the default printer of the README's set-up, writes each job to ~/PDF a moment
+        ' after Print returns.
+        Dim folder = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
+        IO.Directory.CreateDirectory(folder)
+        Dim before = IO.Directory.GetFiles(folder).ToDictionary(Function(f) f, Function(f) IO.File.GetLastWriteTimeUtc(f))
         Using frm = Db.OpenMainWindow(), dlg As New Dialogs
             frm.mnuPrint.PerformClick()
-            Dim doc = dlg.Previews.Single.Document
-            doc.PrintController = New Printing.PreviewPrintController
-            doc.Print()
-            Dim page = CType(CType(doc.PrintController, Printing.PreviewPrintController).GetPreviewPageInfo.Single.Image, Bitmap)
-            ' The map's plain background, turned and drawn at (20, 20) of the page.
-            Assert.Equal(Color.FromArgb(242, 239, 233).ToArgb, page.GetPixel(60, 60).ToArgb)
-            Assert.Equal(Color.White.ToArgb, page.GetPixel(10, 10).ToArgb)
             frm.Close()
+        End Using
+        Dim pdf As String = Nothing
+        Assert.True(Pump(Function()
+                             pdf = IO.Directory.GetFiles(folder, "*.pdf").FirstOrDefault(Function(f) Not before.ContainsKey(f) OrElse before(f) <> IO.File.GetLastWriteTimeUtc(f))
+                             Return pdf IsNot Nothing AndAlso IO.File.ReadAllText(pdf).TrimEnd.EndsWith("%%EOF")
+                         End Function, 30000))
+        ' ghostscript renders the page: the map's plain background is on it, not a blank page.
+        Dim png = IO.Path.Combine(IO.Path.GetTempPath(), "menutests-print.png")
+        Process.Start("gs", String.Format("-q -dBATCH -dNOPAUSE -sDEVICE=png16m -r20 -o ""{0}"" ""{1}""", png, pdf)).WaitForExit()
+        Using page As New Bitmap(png)
+            Dim background = 0
+            For x = 0 To page.Width - 1
+                For y = 0 To page.Height - 1
+                    Dim c = page.GetPixel(x, y)
+                    If Math.Abs(c.R - 242) + Math.Abs(c.G - 239) + Math.Abs(c.B - 233) < 8 Then background += 1
+                Next
+            Next
+            Assert.True(background > page.Width * page.Height \ 10, background & " pixels of the map's background")
         End Using
     End Sub
 

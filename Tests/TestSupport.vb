@@ -91,16 +91,12 @@ End Module
 ''' Answers, in order, the message boxes, input boxes and file dialogs that an action shows, and
 ''' keeps the text of each. A message box takes the next DialogResult given (OK when none is
 ''' left), an input box the next String and a file dialog the next file name (Nothing cancels
-''' either).
+''' either). A print dialog is answered with OK; a print preview is closed.
 ''' </summary>
 Friend Class Dialogs
     Implements IDisposable
 
     Public ReadOnly Texts As New List(Of String)
-    ''' <summary>
-    ''' The print previews shown, closed at once.
-    ''' </summary>
-    Public ReadOnly Previews As New List(Of PrintPreviewDialog)
     Private ReadOnly m_Answers As Queue(Of Object)
     Private WithEvents m_Timer As New Timer With {.Interval = 20}
     Private Const Hidden As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
@@ -117,14 +113,12 @@ Friend Class Dialogs
     Private Sub Answer(ByVal sender As Object, ByVal e As EventArgs) Handles m_Timer.Tick
         For Each frm As Form In Application.OpenForms.Cast(Of Form).ToArray()
             If Not frm.Modal OrElse Not frm.Visible Then Continue For
-            If TypeOf frm Is PrintPreviewDialog Then
-                Previews.Add(CType(frm, PrintPreviewDialog))
-                frm.Close()
-                Continue For
-            End If
+            If TypeOf frm Is PrintPreviewDialog Then frm.Close() : Continue For
             Dim text = frm.GetType.GetField("msgbox_text", Hidden)
             Dim owner = frm.GetType.GetField("owner", Hidden)
-            If owner IsNot Nothing AndAlso TypeOf owner.GetValue(frm) Is FileDialog Then
+            If owner IsNot Nothing AndAlso TypeOf owner.GetValue(frm) Is PrintDialog Then
+                CType(frm.AcceptButton, Button).PerformClick()
+            ElseIf owner IsNot Nothing AndAlso TypeOf owner.GetValue(frm) Is FileDialog Then
                 Dim dlg = CType(owner.GetValue(frm), FileDialog)
                 Texts.Add(dlg.Title)
                 Dim file = CStr(NextAnswer())

@@ -139,11 +139,18 @@ Partial Public Class PublicGP
     End Sub
 
     Private Sub mnuPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPrint.Click
-        ' The preview draws the page through GraphicPrint; its print button sends it to a printer.
-        Dim ppd As New PrintPreviewDialog
-        ppd.Document = New Printing.PrintDocument
-        AddHandler ppd.Document.PrintPage, AddressOf GraphicPrint
-        ppd.ShowDialog()
+        Dim pd As New PrintDialog
+        pd.Document = New Printing.PrintDocument
+        If pd.ShowDialog <> Windows.Forms.DialogResult.OK Then Exit Sub
+        ' Mono's printer page has no visible bounds, so GraphicPrint draws a preview page and its picture is printed.
+        Dim preview As New Printing.PrintDocument
+        Dim controller As New Printing.PreviewPrintController
+        preview.PrintController = controller
+        AddHandler preview.PrintPage, AddressOf GraphicPrint
+        preview.Print()
+        Dim page As Image = controller.GetPreviewPageInfo(0).Image
+        AddHandler pd.Document.PrintPage, Sub(s As Object, pe As Printing.PrintPageEventArgs) pe.Graphics.DrawImage(page, pe.PageBounds)
+        pd.Document.Print()
     End Sub
 #End Region
 
