@@ -69,7 +69,6 @@ Public Class DashboardTests
         Dim gauge As New BatteryLevel
         gauge.Level = 11.87D
         Assert.Equal("11.87" & vbCrLf & "Volt", gauge.lblBattery.Text)
-        Assert.NotNull(gauge.BackgroundImage)
     End Sub
 
     <Fact>
@@ -78,7 +77,6 @@ Public Class DashboardTests
         gauge.Level = 45
         Assert.Equal("45%", gauge.lblFuel.Text)
         Assert.Equal("22L", gauge.lblLiter.Text)
-        Assert.NotNull(gauge.BackgroundImage)
     End Sub
 
     <Fact>

@@ -57,7 +57,6 @@ Public Class StartTests
         ' The password is kept as the log-in keeps it: the log-in finds the user and stops at
         ' the licence, which a new user does not have.
         Assert.Equal("Login error", LogIn("newbie", "secret1"))
-        Assert.Equal("Login error", LogIn("newbie", "secret1"))
     End Sub
 
     <Fact>

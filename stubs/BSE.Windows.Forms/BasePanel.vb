@@ -113,14 +113,6 @@ Namespace BSE.Windows.Forms
             End Using
         End Sub
 
-        ''' <summary>Draws the close icon as a plain cross.</summary>
-        Protected Shared Sub DrawCloseGlyph(g As Graphics, r As Rectangle, color As Color)
-            Using pen As New Pen(ColorOr(color, SystemColors.ControlText), 2)
-                g.DrawLine(pen, r.Left, r.Top, r.Right - 1, r.Bottom - 1)
-                g.DrawLine(pen, r.Left, r.Bottom - 1, r.Right - 1, r.Top)
-            End Using
-        End Sub
-
         ''' <summary>Draws the expand icon as a plain triangle pointing in the given direction.</summary>
         Protected Shared Sub DrawArrowGlyph(g As Graphics, r As Rectangle, color As Color, direction As ArrowDirection)
             Dim midX = r.Left + r.Width \ 2

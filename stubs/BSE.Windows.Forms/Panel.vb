@@ -4,7 +4,7 @@ Imports System.Drawing.Drawing2D
 Namespace BSE.Windows.Forms
 
     ''' <summary>
-    ''' A captioned panel with an optional close icon and expand icon at the right of its caption.
+    ''' A captioned panel with an optional expand icon at the right of its caption.
     ''' Folding (Expand = False) hides the child controls and shrinks the panel to its caption:
     ''' its height, or its width when docked Left or Right. Unfolding restores the size it had.
     ''' </summary>
@@ -16,10 +16,9 @@ Namespace BSE.Windows.Forms
         Private m_expand As Boolean = True
         Private m_expandedExtent As Integer
         Private m_foldedSideways As Boolean
-        Private m_showCloseIcon As Boolean
         Private m_showExpandIcon As Boolean
 
-        ''' <summary>Raised when the close icon is clicked. The panel itself does nothing else.</summary>
+        ''' <summary>The program handles it; this panel shows no close icon, so nothing raises it.</summary>
         Public Event CloseClick(sender As Object, e As EventArgs)
 
         ''' <summary>Raised when the expand icon is clicked, after Expand has been toggled and the panel folded or unfolded.</summary>
@@ -27,16 +26,6 @@ Namespace BSE.Windows.Forms
 
         Public Property AssociatedSplitter As System.Windows.Forms.Splitter
         Public Property LinearGradientMode As LinearGradientMode = LinearGradientMode.Vertical
-
-        Public Property ShowCloseIcon As Boolean
-            Get
-                Return m_showCloseIcon
-            End Get
-            Set(value As Boolean)
-                m_showCloseIcon = value
-                Invalidate()
-            End Set
-        End Property
 
         Public Property ShowExpandIcon As Boolean
             Get
@@ -105,21 +94,13 @@ Namespace BSE.Windows.Forms
             Return Math.Max(6, Math.Min(12, CaptionHeight - 8))
         End Function
 
-        Private Function CloseIconBounds() As Rectangle
-            If Not m_showCloseIcon OrElse IsFoldedSideways Then Return Rectangle.Empty
-            Dim side = IconSize()
-            Return New Rectangle(ClientSize.Width - IconMargin - side, (CaptionHeight - side) \ 2, side, side)
-        End Function
-
         Private Function ExpandIconBounds() As Rectangle
             If Not m_showExpandIcon Then Return Rectangle.Empty
             Dim side = IconSize()
             If IsFoldedSideways Then
                 Return New Rectangle((ClientSize.Width - side) \ 2, (CaptionHeight - side) \ 2, side, side)
             End If
-            Dim right = ClientSize.Width - IconMargin
-            If m_showCloseIcon Then right -= side + IconMargin
-            Return New Rectangle(right - side, (CaptionHeight - side) \ 2, side, side)
+            Return New Rectangle(ClientSize.Width - IconMargin - side, (CaptionHeight - side) \ 2, side, side)
         End Function
 
         ''' <summary>The way the expand triangle points: towards where the panel goes when the icon is clicked.</summary>
@@ -139,9 +120,7 @@ Namespace BSE.Windows.Forms
         Protected Overrides Sub OnMouseClick(e As MouseEventArgs)
             MyBase.OnMouseClick(e)
             If e.Button <> MouseButtons.Left Then Return
-            If CloseIconBounds().Contains(e.Location) Then
-                RaiseEvent CloseClick(Me, EventArgs.Empty)
-            ElseIf ExpandIconBounds().Contains(e.Location) Then
+            If ExpandIconBounds().Contains(e.Location) Then
                 Expand = Not m_expand
                 RaiseEvent ExpandClick(Me, EventArgs.Empty)
             End If
@@ -151,7 +130,6 @@ Namespace BSE.Windows.Forms
             MyBase.OnPaint(e)
             Dim colors = CustomColors
             Dim textColor = If(m_expand, colors.CaptionText, ColorOr(colors.CollapsedCaptionText, colors.CaptionText))
-            Dim closeIcon = CloseIconBounds()
             Dim expandIcon = ExpandIconBounds()
 
             If IsFoldedSideways Then
@@ -161,7 +139,6 @@ Namespace BSE.Windows.Forms
             Else
                 Dim textRight = ClientSize.Width - IconMargin
                 If Not expandIcon.IsEmpty Then textRight = expandIcon.Left - IconMargin
-                If Not closeIcon.IsEmpty AndAlso expandIcon.IsEmpty Then textRight = closeIcon.Left - IconMargin
                 PaintCaption(e.Graphics, New Rectangle(0, 0, ClientSize.Width, CaptionHeight),
                              New Rectangle(4, 0, textRight - 4, CaptionHeight),
                              colors.CaptionGradientBegin, colors.CaptionGradientEnd, textColor, False)
@@ -170,7 +147,6 @@ Namespace BSE.Windows.Forms
                 End Using
             End If
 
-            If Not closeIcon.IsEmpty Then DrawCloseGlyph(e.Graphics, closeIcon, colors.CaptionCloseIcon)
             If Not expandIcon.IsEmpty Then DrawArrowGlyph(e.Graphics, expandIcon, colors.CaptionExpandIcon, ExpandDirection())
         End Sub
 

@@ -75,7 +75,7 @@ Namespace CrystalDecisions.CrystalReports.Engine
             Dim fields = properties.Where(Function(p) p.Name.StartsWith("Parameter_") AndAlso p.Name.Length > "Parameter_".Length) _
                                    .Select(Function(p) New ParameterFieldDefinition(p.Name.Substring("Parameter_".Length))).ToList()
             Dim sections = properties.Where(Function(p) Regex.IsMatch(p.Name, "^Section\d+$")) _
-                                     .Select(Function(p) New Section(p.Name)).ToList()
+                                     .Select(Function(p) New Section()).ToList()
             _database = New Database(New ReadOnlyCollection(Of Table)(New List(Of Table) From {New Table("Table1")}))
             _dataDefinition = New DataDefinition(New ReadOnlyCollection(Of ParameterFieldDefinition)(fields))
             _reportDefinition = New ReportDefinition(New ReadOnlyCollection(Of Section)(sections))
@@ -153,10 +153,7 @@ Namespace CrystalDecisions.CrystalReports.Engine
     End Class
 
     Public Class Section
-        Public ReadOnly Property Name As String
-
-        Friend Sub New(name As String)
-            Me.Name = name
+        Friend Sub New()
         End Sub
     End Class
 

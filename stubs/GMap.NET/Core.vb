@@ -36,12 +36,6 @@ Namespace GMap.NET
             End Set
         End Property
 
-        Public ReadOnly Property IsEmpty As Boolean
-            Get
-                Return m_lat = 0 AndAlso m_lng = 0
-            End Get
-        End Property
-
         Public Shared Operator =(ByVal a As PointLatLng, ByVal b As PointLatLng) As Boolean
             Return a.m_lat = b.m_lat AndAlso a.m_lng = b.m_lng
         End Operator
@@ -57,10 +51,6 @@ Namespace GMap.NET
 
         Public Overrides Function GetHashCode() As Integer
             Return m_lat.GetHashCode() Xor (m_lng.GetHashCode() << 1)
-        End Function
-
-        Public Overrides Function ToString() As String
-            Return String.Format(CultureInfo.InvariantCulture, "{{Lat={0}, Lng={1}}}", m_lat, m_lng)
         End Function
     End Structure
 
@@ -79,10 +69,6 @@ Namespace GMap.NET
             Me.Bottom = bottom
             Me.Right = right
         End Sub
-
-        Public Overrides Function ToString() As String
-            Return String.Format(CultureInfo.InvariantCulture, "{{Top={0}, Left={1}, Bottom={2}, Right={3}}}", Top, Left, Bottom, Right)
-        End Function
     End Structure
 
     ''' <summary>
@@ -136,8 +122,6 @@ Namespace GMap.NET
 
     Public Enum MouseWheelZoomType
         MousePositionAndCenter
-        MousePositionWithoutCenter
-        ViewCenter
     End Enum
 
     ''' <summary>

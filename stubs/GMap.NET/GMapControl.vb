@@ -195,14 +195,14 @@ Namespace GMap.NET.WindowsForms
 #Region "Zoom and centre"
 
         ''' <summary>
-        ''' Fits the visible markers of the overlay with this Id into the view.
+        ''' Fits the markers of the overlay with this Id into the view.
         ''' </summary>
         Public Function ZoomAndCenterMarkers(ByVal overlayId As String) As Boolean
             Dim o As GMapOverlay = FindOverlay(overlayId)
             If o Is Nothing Then Return False
             Dim points As New List(Of PointLatLng)
             For Each m As GMapMarker In o.Markers
-                If m IsNot Nothing AndAlso m.IsVisible Then points.Add(m.Position)
+                If m IsNot Nothing Then points.Add(m.Position)
             Next
             Return FitPoints(points)
         End Function
@@ -310,7 +310,7 @@ Namespace GMap.NET.WindowsForms
             g.SmoothingMode = SmoothingMode.AntiAlias
 
             For Each o As GMapOverlay In Overlays
-                If o Is Nothing OrElse Not o.IsVisibile Then Continue For
+                If o Is Nothing Then Continue For
                 If PolygonsEnabled Then
                     For Each polygon As GMapPolygon In o.Polygons
                         If polygon IsNot Nothing Then DrawPolygon(g, polygon)
@@ -325,7 +325,6 @@ Namespace GMap.NET.WindowsForms
                     For Each m As GMapMarker In o.Markers
                         If m Is Nothing Then Continue For
                         UpdateMarkerLocalPosition(m)
-                        If Not m.IsVisible Then Continue For
                         ' A marker that fails to draw must not stop the rest of the map.
                         Try
                             m.OnRender(g)
@@ -338,9 +337,9 @@ Namespace GMap.NET.WindowsForms
             ' Tooltips go last so that they lie on top of every marker.
             If MarkersEnabled Then
                 For Each o As GMapOverlay In Overlays
-                    If o Is Nothing OrElse Not o.IsVisibile Then Continue For
+                    If o Is Nothing Then Continue For
                     For Each m As GMapMarker In o.Markers
-                        If m Is Nothing OrElse Not m.IsVisible OrElse String.IsNullOrEmpty(m.ToolTipText) Then Continue For
+                        If m Is Nothing OrElse String.IsNullOrEmpty(m.ToolTipText) Then Continue For
                         If m.ToolTipMode = MarkerTooltipMode.Always OrElse (m.ToolTipMode = MarkerTooltipMode.OnMouseOver AndAlso IsUnderMouse(m)) Then
                             DrawToolTip(g, m)
                         End If
@@ -418,9 +417,9 @@ Namespace GMap.NET.WindowsForms
         Private Function FindHoveredMarker() As GMapMarker
             If Not m_mouseInside OrElse Not MarkersEnabled Then Return Nothing
             For Each o As GMapOverlay In Overlays
-                If o Is Nothing OrElse Not o.IsVisibile Then Continue For
+                If o Is Nothing Then Continue For
                 For Each m As GMapMarker In o.Markers
-                    If m IsNot Nothing AndAlso m.IsVisible AndAlso m.ToolTipMode = MarkerTooltipMode.OnMouseOver AndAlso Not String.IsNullOrEmpty(m.ToolTipText) AndAlso IsUnderMouse(m) Then Return m
+                    If m IsNot Nothing AndAlso m.ToolTipMode = MarkerTooltipMode.OnMouseOver AndAlso Not String.IsNullOrEmpty(m.ToolTipText) AndAlso IsUnderMouse(m) Then Return m
                 Next
             Next
             Return Nothing
@@ -488,25 +487,13 @@ Namespace GMap.NET.WindowsForms
         End Sub
 
         ''' <summary>
-        ''' One zoom level per wheel notch. MousePositionAndCenter first centres on the point under
-        ''' the mouse; MousePositionWithoutCenter keeps that point under the mouse; ViewCenter zooms
-        ''' about the centre.
+        ''' One zoom level per wheel notch (MousePositionAndCenter): the map first centres on the
+        ''' point under the mouse.
         ''' </summary>
         Protected Overrides Sub OnMouseWheel(ByVal e As MouseEventArgs)
             If e.Delta <> 0 Then
-                Dim target As Double = Zoom + If(e.Delta > 0, 1, -1)
-                Dim underMouse As PointLatLng = FromLocalToLatLng(e.X, e.Y)
-                Select Case MouseWheelZoomType
-                    Case Global.GMap.NET.MouseWheelZoomType.MousePositionAndCenter
-                        Position = underMouse
-                        Zoom = target
-                    Case Global.GMap.NET.MouseWheelZoomType.MousePositionWithoutCenter
-                        Zoom = target
-                        Dim now As Point = FromLatLngToLocal(underMouse)
-                        Offset(e.X - now.X, e.Y - now.Y)
-                    Case Else
-                        Zoom = target
-                End Select
+                Position = FromLocalToLatLng(e.X, e.Y)
+                Zoom = Zoom + If(e.Delta > 0, 1, -1)
             End If
             MyBase.OnMouseWheel(e)
         End Sub

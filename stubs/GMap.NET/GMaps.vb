@@ -123,12 +123,6 @@ Namespace GMap.NET
 
 #Region "Cache"
 
-        Public ReadOnly Property CacheCount As Integer
-            Get
-                Return m_cache.Count
-            End Get
-        End Property
-
         ''' <summary>
         ''' Empties the cache and returns how many entries it held.
         ''' </summary>

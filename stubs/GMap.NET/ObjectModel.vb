@@ -2,24 +2,15 @@
 ' holds an overlay's markers, routes and polygons, and its change event.
 Namespace GMap.NET.ObjectModel
 
-    Public Enum NotifyCollectionChangedAction
-        Add
-        Remove
-        Replace
-        Reset
-    End Enum
-
     Public Class NotifyCollectionChangedEventArgs
         Inherits EventArgs
 
-        Public ReadOnly Property Action As NotifyCollectionChangedAction
-        ''' <summary>The items added (Add, Replace), else Nothing.</summary>
+        ''' <summary>The items added (add, replace), else Nothing.</summary>
         Public ReadOnly Property NewItems As Global.System.Collections.IList
-        ''' <summary>The items removed (Remove, Replace, and every item a Clear removed), else Nothing.</summary>
+        ''' <summary>The items removed (remove, replace, and every item a Clear removed), else Nothing.</summary>
         Public ReadOnly Property OldItems As Global.System.Collections.IList
 
-        Public Sub New(ByVal action As NotifyCollectionChangedAction, ByVal newItems As Global.System.Collections.IList, ByVal oldItems As Global.System.Collections.IList)
-            Me.Action = action
+        Public Sub New(ByVal newItems As Global.System.Collections.IList, ByVal oldItems As Global.System.Collections.IList)
             Me.NewItems = newItems
             Me.OldItems = oldItems
         End Sub
@@ -36,25 +27,25 @@ Namespace GMap.NET.ObjectModel
 
         Protected Overrides Sub InsertItem(ByVal index As Integer, ByVal item As T)
             MyBase.InsertItem(index, item)
-            RaiseEvent CollectionChanged(Me, New NotifyCollectionChangedEventArgs(NotifyCollectionChangedAction.Add, New List(Of T) From {item}, Nothing))
+            RaiseEvent CollectionChanged(Me, New NotifyCollectionChangedEventArgs(New List(Of T) From {item}, Nothing))
         End Sub
 
         Protected Overrides Sub RemoveItem(ByVal index As Integer)
             Dim item As T = Me(index)
             MyBase.RemoveItem(index)
-            RaiseEvent CollectionChanged(Me, New NotifyCollectionChangedEventArgs(NotifyCollectionChangedAction.Remove, Nothing, New List(Of T) From {item}))
+            RaiseEvent CollectionChanged(Me, New NotifyCollectionChangedEventArgs(Nothing, New List(Of T) From {item}))
         End Sub
 
         Protected Overrides Sub SetItem(ByVal index As Integer, ByVal item As T)
             Dim old As T = Me(index)
             MyBase.SetItem(index, item)
-            RaiseEvent CollectionChanged(Me, New NotifyCollectionChangedEventArgs(NotifyCollectionChangedAction.Replace, New List(Of T) From {item}, New List(Of T) From {old}))
+            RaiseEvent CollectionChanged(Me, New NotifyCollectionChangedEventArgs(New List(Of T) From {item}, New List(Of T) From {old}))
         End Sub
 
         Protected Overrides Sub ClearItems()
             Dim old As New List(Of T)(Me)
             MyBase.ClearItems()
-            RaiseEvent CollectionChanged(Me, New NotifyCollectionChangedEventArgs(NotifyCollectionChangedAction.Reset, Nothing, old))
+            RaiseEvent CollectionChanged(Me, New NotifyCollectionChangedEventArgs(Nothing, old))
         End Sub
     End Class
 

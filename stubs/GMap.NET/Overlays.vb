@@ -9,8 +9,6 @@ Namespace GMap.NET.WindowsForms
     ''' repaints the control.
     ''' </summary>
     Public Class GMapOverlay
-        Private m_isVisible As Boolean = True
-
         Public ReadOnly Property Id As String
         Public ReadOnly Property Control As GMapControl
         Public ReadOnly Property Markers As New ObservableCollection(Of GMapMarker)
@@ -24,25 +22,6 @@ Namespace GMap.NET.WindowsForms
             AddHandler Routes.CollectionChanged, AddressOf Items_CollectionChanged
             AddHandler Polygons.CollectionChanged, AddressOf Items_CollectionChanged
         End Sub
-
-        Public Property IsVisibile As Boolean
-            Get
-                Return m_isVisible
-            End Get
-            Set(ByVal value As Boolean)
-                m_isVisible = value
-                Repaint()
-            End Set
-        End Property
-
-        Public Property IsVisible As Boolean
-            Get
-                Return IsVisibile
-            End Get
-            Set(ByVal value As Boolean)
-                IsVisibile = value
-            End Set
-        End Property
 
         ''' <summary>
         ''' A marker, route or polygon added to one of the lists belongs to this overlay; a removed
@@ -69,7 +48,6 @@ Namespace GMap.NET.WindowsForms
 
     Public Enum MarkerTooltipMode
         OnMouseOver
-        Never
         Always
     End Enum
 
@@ -82,7 +60,6 @@ Namespace GMap.NET.WindowsForms
         Private m_overlay As GMapOverlay
         Private m_toolTipText As String
         Private m_toolTipMode As MarkerTooltipMode = MarkerTooltipMode.OnMouseOver
-        Private m_isVisible As Boolean = True
 
         Public Property LocalPosition As Point
         Public Property Offset As Point
@@ -132,16 +109,6 @@ Namespace GMap.NET.WindowsForms
             End Get
             Set(ByVal value As MarkerTooltipMode)
                 m_toolTipMode = value
-                Repaint()
-            End Set
-        End Property
-
-        Public Property IsVisible As Boolean
-            Get
-                Return m_isVisible
-            End Get
-            Set(ByVal value As Boolean)
-                m_isVisible = value
                 Repaint()
             End Set
         End Property
