@@ -115,11 +115,11 @@ Friend Class Dialogs
             If Not frm.Modal OrElse Not frm.Visible Then Continue For
             If TypeOf frm Is PrintPreviewDialog Then frm.Close() : Continue For
             Dim text = frm.GetType.GetField("msgbox_text", Hidden)
-            Dim owner = frm.GetType.GetField("owner", Hidden)
-            If owner IsNot Nothing AndAlso TypeOf owner.GetValue(frm) Is PrintDialog Then
+            Dim owner = frm.GetType.GetField("owner", Hidden)?.GetValue(frm)
+            If TypeOf owner Is PrintDialog Then
                 CType(frm.AcceptButton, Button).PerformClick()
-            ElseIf owner IsNot Nothing AndAlso TypeOf owner.GetValue(frm) Is FileDialog Then
-                Dim dlg = CType(owner.GetValue(frm), FileDialog)
+            ElseIf TypeOf owner Is FileDialog Then
+                Dim dlg = CType(owner, FileDialog)
                 Texts.Add(dlg.Title)
                 Dim file = CStr(NextAnswer())
                 If file Is Nothing Then
