@@ -212,7 +212,10 @@ Public Class EditorTests
             Dim routes = CType(GetType(PublicGP.PublicGP).GetField("routes", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm), GMap.NET.WindowsForms.GMapOverlay)
             Assert.Equal(lines.Length, routes.Routes.Sum(Function(r) r.Points.Count))
             Assert.True(frm.rbPeriodCustom.Checked)
-            ' The period starts at the file's last (oldest) point.
+            ' Each marker stands on its unit's newest point, and the period starts at the file's
+            ' last (oldest) point.
+            Dim markers = CType(GetType(PublicGP.PublicGP).GetField("markers", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm), GMap.NET.WindowsForms.GMapOverlay)
+            Assert.Equal(40.6045, markers.Markers.Single(Function(m) Equals(m.Tag, 1001)).Position.Lat)
             Assert.Equal(CDate(lines.Last.Split(","c)(2)).ToLocalTime, frm.dtpFromDate.Value)
             frm.Close()
         End Using
@@ -233,6 +236,22 @@ Public Class EditorTests
             Assert.True(File.Exists(log), log)
             frm.Close()
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub CheckForUpdatesWithTheInstalledVersionSaysItIsTheLatest()
+        Dim version = Path.Combine(Db.Root, "stubs", "WebServer", "www", "updates", "publicgp", "version.dat")
+        ' The file may end with a line break.
+        File.WriteAllText(version, "1.0.0.0" & vbCrLf)
+        Try
+            Using frm = Db.OpenMainWindow(), dlg As New Dialogs
+                frm.mnuCheckForUpdates.PerformClick()
+                Assert.Equal({"You have latest version installed!"}, dlg.Texts)
+                frm.Close()
+            End Using
+        Finally
+            File.WriteAllText(version, "1.0.1.0")
+        End Try
     End Sub
 
     <Fact>

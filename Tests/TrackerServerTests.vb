@@ -270,7 +270,9 @@ Public Class TrackerServerTests
 
     <Fact>
     Public Sub SendSendsTheCommandToTheChosenContactOrEverySelectedOne()
-        Using gateway As New UdpClient(New IPEndPoint(IPAddress.Loopback, 21000))
+        ' A gateway port above the range of a Short.
+        Db.Scalar("UPDATE GPSusers SET ServerPort=41000 WHERE ID=1")
+        Using gateway As New UdpClient(New IPEndPoint(IPAddress.Loopback, 41000))
             Dim frm = Db.OpenMainWindow()
             OpenCommandPanel(frm)
             frm.cboCommandList.SelectedItem = ClsGTVTGPRSTransCommand.EnumVehicleGPRSCommand.Track_by_Interval
@@ -309,6 +311,13 @@ Public Class TrackerServerTests
             frm.cboCommandParameter.SelectedIndex = 1
             frm.btnCommandSend.PerformClick()
             Assert.Equal(1, CInt(DataOf(Received(gateway), "00001002", ClsGTVTGPRSTransCommand.EnumGTVTGPRSCommand.Read_Logged_Data)(3)))
+            ' The first mode in the list goes as 0.
+            frm.cboCommandList.SelectedItem = ClsGTVTGPRSTransCommand.EnumPersonalGPRSCommand.ChangeIPPortAPN
+            frm.cboCommandParameter.SelectedIndex = 0
+            frm.txtCmdParValue.Text = "127.0.0.1:21001"
+            frm.txtCmdParValue2.Text = "apn"
+            frm.btnCommandSend.PerformClick()
+            Assert.Equal("0,127.0.0.1,21001,apn", Text.Encoding.ASCII.GetString(DataOf(Received(gateway), "00001002", ClsGTVTGPRSTransCommand.EnumGTVTGPRSCommand.ChangeIPPortAPN)))
         End Using
     End Sub
 
@@ -324,6 +333,82 @@ Public Class TrackerServerTests
             Assert.Equal({"Parameter not correct!"}, dlg.Texts)
             Assert.Null(Received(gateway, 500))
         End Using
+    End Sub
+
+#End Region
+
+#Region "A tracker on TCP"
+
+    ''' <summary>The next whole packet on the stream; its third and fourth bytes give its length.</summary>
+    Private Shared Function Packet(ByVal stream As NetworkStream) As Byte()
+        Dim bytes(3) As Byte
+        Dim count = 0
+        While count < bytes.Length
+            Dim read = stream.Read(bytes, count, bytes.Length - count)
+            Assert.NotEqual(0, read)
+            count += read
+            If count = 4 Then Array.Resize(bytes, bytes(2) * 256 + bytes(3))
+        End While
+        Return bytes
+    End Function
+
+    <Fact>
+    Public Sub ATcpTrackerIsAnsweredForEachPacketPassesTheSecurityCheckAndGetsRetries()
+        Dim listener As New TcpListener(IPAddress.Loopback, 0)
+        listener.Start()
+        Using tracker As New TcpClient
+            tracker.Connect(CType(listener.LocalEndpoint, IPEndPoint))
+            Dim server As New ClsSocketGTVT(listener.AcceptSocket(), "en-US")
+            Dim stream = tracker.GetStream()
+            stream.ReadTimeout = 5000
+            Try
+                ' Two logins in one write, then one cut in two: each gets its confirmation.
+                Dim login = Function(id As String) Datagram(id, ClsGTVTGPRSTransCommand.EnumGTVTGPRSCommand.Login, {})
+                Dim confirmed = Function(id As String) ClsGTVTGPRSTransCommand.LoginConfirmed(id, ClsGTVTGPRSTransCommand.EnumLoginFlag.Successed)
+                stream.Write(login("00001001").Concat(login("00001002")).ToArray(), 0, 34)
+                Assert.Equal(confirmed("00001001"), Packet(stream))
+                Assert.Equal(confirmed("00001002"), Packet(stream))
+                stream.Write(login("00001003"), 0, 9)
+                Threading.Thread.Sleep(300)
+                stream.Write(login("00001003"), 9, 8)
+                Assert.Equal(confirmed("00001003"), Packet(stream))
+
+                ' The tracker answers the security challenge with its check code. A wrong answer
+                ' would get the "format" command.
+                server.sendSecurityCommand()
+                Dim challenge = DataOf(Packet(stream), "00001003", ClsGTVTGPRSTransCommand.EnumGTVTGPRSCommand.Sec_Test)
+                Dim answer(7) As Byte
+                ClsSocketGTVT.CalcCheckCode(answer, challenge, 8, &H53A6)
+                stream.Write(Datagram("00001003", ClsGTVTGPRSTransCommand.EnumGTVTGPRSCommand.Sec_Test, answer), 0, 25)
+                Assert.False(tracker.Client.Poll(1500000, SelectMode.SelectRead))
+
+                ' A batch command goes, then again on each of its three retries.
+                Dim command = Text.Encoding.ASCII.GetString(ClsGTVTGPRSTransCommand.GetSNIMEI("00001003"))
+                server.m_timRetryCommand.Interval = 100
+                server.addBanchCommand(command, "")
+                server.sendBanchCommand()
+                For i = 1 To 4
+                    Assert.Equal(Ascii(command), Packet(stream))
+                Next
+            Finally
+                server.Close()
+                listener.Stop()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AnMT88FrameHoldsItsLengthAndTheTwoHexDigitsOfItsByteSum()
+        ' "@@", the flag, the length of ",123,A10*", the sum and CR LF, and those.
+        Dim frame = ClsMT88GPRSTransCommand.getServerToTerminalCommand("123", "A10", New Byte() {})
+        Assert.Equal("13,123,A10*", Text.Encoding.ASCII.GetString(frame, 3, 11))
+        Dim sum = frame.Take(14).Sum(Function(b) CInt(b)) Mod 256
+        Assert.Equal(sum.ToString("X2") & vbCrLf, Text.Encoding.ASCII.GetString(frame, 14, frame.Length - 14))
+        ' The text form writes each separator as its two hex digits.
+        Dim textFrame = ClsMT88GPRSTransCommand.getServerToTerminalCommand("F", "123", "A10", "5")
+        Assert.Equal("4040F182C1232CA102C52A", textFrame.Substring(0, 22))
+        Assert.Equal(ClsMT88GPRSTransCommand.getCheckSum(textFrame.Substring(0, 22)) & "0D0A", textFrame.Substring(22))
+        Assert.Equal("83", ClsMT88GPRSTransCommand.getCheckSum("AB"))
     End Sub
 
 #End Region

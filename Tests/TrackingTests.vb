@@ -144,7 +144,10 @@ Public Class TrackingTests
         Using frm = Db.OpenMainWindow()
             Db.Scalar("UPDATE GPSusers SET DisplayName='Night van' WHERE ID=1001")
             Db.Scalar("UPDATE GPSsettings SET TrackingType=1 WHERE UserID=1")
+            ' Units that have sent nothing yet are listed too.
+            Db.Scalar("DELETE FROM GPSlog")
             frm.mnuRefresh.PerformClick()
+            Assert.Equal({1001, 1002}, frm.panConnections.Controls.OfType(Of Connection).Select(Function(c) c.cID).OrderBy(Function(id) id))
             Assert.Equal("Night van", Tile(frm, 1001).UserName)
             Assert.Equal(1, frm.cboMarPolChoice.SelectedIndex)
             frm.Close()
@@ -189,6 +192,31 @@ Public Class TrackingTests
             frm.mnuServerStop.PerformClick()
             frm.Close()
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub UnderACommaCultureTheGaugesShowTheStoredDecimals()
+        Dim german As New Globalization.CultureInfo("de-DE")
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = german
+        Globalization.CultureInfo.DefaultThreadCurrentCulture = german
+        Db.Scalar("UPDATE GPSsettings SET UpdateTimer=1 WHERE UserID=1")
+        Try
+            Using frm = Db.OpenMainWindow()
+                frm.mnuServerStart.PerformClick()
+                DoubleClick(Tile(frm, 1001))
+                ' A tick shows the picked unit's newest report.
+                Db.Scalar("INSERT INTO GPSlog (DateAndTime, UserID, Position_Latitude, Position_Longitude, HDOP, External_Battery, Raw) VALUES (UTC_TIMESTAMP(), 1001, 40.6, 22.98, 1.5, 11.25, 'new')")
+                Assert.True(Pump(Function() frm.GpSsignal1.Level <> 1D, 10000))
+                Assert.Equal(11.25D, frm.BatteryLevel1.Level)
+                Assert.Equal(1.5D, frm.GpSsignal1.Level)
+                frm.mnuServerStop.PerformClick()
+                frm.Close()
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+            Globalization.CultureInfo.DefaultThreadCurrentCulture = Nothing
+        End Try
     End Sub
 
     <Fact>

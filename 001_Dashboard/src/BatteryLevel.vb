@@ -61,7 +61,7 @@ Public Class BatteryLevel
                 Me.BackgroundImage = ImageList1.Images(8)
             Case 96 To 98
                 Me.BackgroundImage = ImageList1.Images(9)
-            Case 99 To 100
+            Case Is >= 99
                 Me.BackgroundImage = ImageList1.Images(10)
             Case Else
                 Me.BackgroundImage = ImageList1.Images(0)

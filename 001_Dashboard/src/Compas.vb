@@ -64,6 +64,13 @@ Public Class Compas
         ' Zero-padded: heading 7 shows 007°, altitude 85 shows 0085m.
         G.DrawString(String.Format("{0,3:000}°", Heading), Font, BS, 0, 0)
         G.DrawString(String.Format("{0,4:0000}m", Altitude), Font, BS, 0, Height - 3 * f)
+        G.Dispose()
+        AnyPen.Dispose()
+        NorthPen.Dispose()
+        OtherPen.Dispose()
+        BS.Dispose()
+        DS.Dispose()
+        NS.Dispose()
     End Sub
 
 End Class

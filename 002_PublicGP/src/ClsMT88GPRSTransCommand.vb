@@ -34,7 +34,7 @@ Friend Class ClsMT88GPRSTransCommand
     Public Shared Function getServerToTerminalCommand(ByVal strflg As String, ByVal id As String, ByVal command As String, ByVal data As String) As String
         Dim commandstr As String
         If data.Length > 0 Then
-            commandstr &= (&H2E).ToString("X2") & id & (&H2C).ToString("X2") & command & (&H2C).ToString("X2") & data
+            commandstr &= (&H2C).ToString("X2") & id & (&H2C).ToString("X2") & command & (&H2C).ToString("X2") & data
         Else
             commandstr &= (&H2C).ToString("X2") & id & (&H2C).ToString("X2") & command
         End If
@@ -56,7 +56,7 @@ Friend Class ClsMT88GPRSTransCommand
         For i = 0 To tmp.Length - 1
             checksum = CByte((CInt(checksum) + tmp(i)) Mod 256)
         Next
-        Return checksum.ToString((&H1).ToString("X2")).PadLeft(2, "0")
+        Return checksum.ToString("X2")
     End Function
 
     ''' <summary>
@@ -68,7 +68,7 @@ Friend Class ClsMT88GPRSTransCommand
         For i = 0 To b.Length - 1
             checksum = CByte((CInt(checksum) + b(i)) Mod 256)
         Next
-        Return checksum.ToString((&H1).ToString("X2")).PadLeft(2, "0")
+        Return checksum.ToString("X2")
     End Function
 
     Private Shared Function bytesAdd(ByVal bytes1 As Byte(), ByVal bytes2 As Byte()) As Byte()

@@ -208,8 +208,8 @@ Public Class ClsSocketGTVT
             Try
                 If socket.Connected Then
                     socket.Shutdown(SocketShutdown.Both)
-                    socket.Close()
                 End If
+                socket.Close()
             Catch ex As Exception
             End Try
         End If
@@ -228,10 +228,16 @@ Public Class ClsSocketGTVT
         End If
         Dim bolKeepLoop As Boolean = True
         Dim intReadtimes As Integer = 0
+        ' A packet cut off by the end of this read waits in m_strLeft for the rest.
+        If m_strReceived.Length < int5024 + 8 OrElse m_strReceived.Length < int5024 + Integer.Parse(m_strReceived.Substring(int5024 + 4, 4), Globalization.NumberStyles.HexNumber) * 2 Then
+            m_strLeft = m_strReceived.Substring(int5024)
+            Exit Sub
+        End If
         Dim intLimit As Integer = Integer.Parse(m_strReceived.Substring(int5024 + 4, 4), Globalization.NumberStyles.HexNumber)
         Dim packagestring As String = m_strReceived.Substring(int5024, intLimit * 2)
         AnalyseOnePackage(packagestring)
-        Do While int5024 = -1 OrElse m_strReceived.Length <= int5024 OrElse Not bolKeepLoop '索引错误，数据包不合法且第一次没有分析成功
+        int5024 = m_strReceived.IndexOf("2424", int5024 + intLimit * 2)
+        Do While int5024 <> -1 AndAlso m_strReceived.Length > int5024 AndAlso bolKeepLoop ' the further packets of this read
             intReadtimes += 1
             Dim intend As Integer = m_strReceived.IndexOf("0D0A", int5024)
             If intend = -1 Then  '数据不全，直接分析完成，将剩余数据保留
@@ -461,7 +467,7 @@ Public Class ClsSocketGTVT
 
     Private Shared Function CalVal(ByVal val As Short, ByVal data8 As Byte) As Short
         Dim counter As Byte
-        Dim newdata8 As Byte = ((val >> 8) Xor data8)
+        Dim newdata8 As Byte = (((val >> 8) Xor data8) And 255)
         Dim k As Short = 0
         counter = 8
         While counter > 0
@@ -486,7 +492,7 @@ Public Class ClsSocketGTVT
         Dim count As Byte
         Dim counter As Byte
         Dim k As Short
-        Dim num As Short
+        Dim num As Integer
         Dim limit As Byte
 
         Dim Key1 As Byte = CType((tw_EncryptCode >> 8), Byte)
@@ -498,21 +504,21 @@ Public Class ClsSocketGTVT
         limit = 0
         While limit < tb_Len
             If (limit And 1) = 0 Then
-                num = num + (Key1 Xor tb_SouBuf(limit))
+                num = (num + (Key1 Xor tb_SouBuf(limit))) And &HFFFF
             Else
-                num = num << 4
-                num = num + CType((Key2 + tb_SouBuf(limit)), Byte)
+                num = (num << 4) And &HFFFF
+                num = (num + CType((Key2 + CInt(tb_SouBuf(limit))) And 255, Byte)) And &HFFFF
             End If
             limit += 1
         End While
 
         count += 1
-        tb_ObjBuf(count) = CType((num >> 8), Byte)
+        tb_ObjBuf(count - 1) = CType((num >> 8), Byte)
         If count >= tb_Len Then
             Return count
         End If
         count += 1
-        tb_ObjBuf(count) = CType((num And 255), Byte)
+        tb_ObjBuf(count - 1) = CType((num And 255), Byte)
         If count >= tb_Len Then
             Return count
         End If
@@ -533,12 +539,12 @@ Public Class ClsSocketGTVT
         End While
 
         count += 1
-        tb_ObjBuf(count) = CType((k >> 8), Byte)
+        tb_ObjBuf(count - 1) = CType((k >> 8) And 255, Byte)
         If count >= tb_Len Then
             Return count
         End If
         count += 1
-        tb_ObjBuf(count) = CType((k And 255), Byte)
+        tb_ObjBuf(count - 1) = CType((k And 255), Byte)
         If count >= tb_Len Then
             Return count
         End If
@@ -562,12 +568,12 @@ Public Class ClsSocketGTVT
         End While
 
         count += 1
-        tb_ObjBuf(count) = CType((k >> 8), Byte)
+        tb_ObjBuf(count - 1) = CType((k >> 8) And 255, Byte)
         If count >= tb_Len Then
             Return count
         End If
         count += 1
-        tb_ObjBuf(count) = CType((k And 255), Byte)
+        tb_ObjBuf(count - 1) = CType((k And 255), Byte)
         If count >= tb_Len Then
             Return count
         End If
@@ -579,12 +585,12 @@ Public Class ClsSocketGTVT
         End While
 
         count += 1
-        tb_ObjBuf(count) = CType((k >> 8), Byte)
+        tb_ObjBuf(count - 1) = CType((k >> 8) And 255, Byte)
         If count >= tb_Len Then
             Return count
         End If
         count += 1
-        tb_ObjBuf(count) = CType((k And 255), Byte)
+        tb_ObjBuf(count - 1) = CType((k And 255), Byte)
         If count >= tb_Len Then
             Return count
         End If
@@ -688,7 +694,12 @@ Public Class ClsSocketGTVT
                     m_timCommandTimeout.Stop()
                     m_timCommandTimeout.Start()
                 End If
-                m_socket.SendTo(bytes, m_udpEndPoint)
+                If remebercommand Then m_cmd = bytes
+                If m_deviceProtocolType = ProtocolType.Tcp Then
+                    m_socket.Send(bytes)
+                Else
+                    m_socket.SendTo(bytes, m_udpEndPoint)
+                End If
                 Return True
 
             End SyncLock
@@ -754,13 +765,14 @@ Public Class ClsSocketGTVT
         Dim int1A As Integer
         int1B = es.IndexOf("1B") '不包含1B字符
         int1A = es.IndexOf("1A") '不包含1A字符
-        While int1B <> -1 '不包含则退出循环
+        While int1B <> -1 OrElse int1A <> -1 '不包含则退出循环
             m_challengeRng.GetBytes(gpsreturnbyte)
             ReDim checkbytemedium(7)
             CalcCheckCode(checkbytemedium, gpsreturnbyte, 8, &H53A6I)
             int1B = BitConverter.ToString(checkbytemedium).IndexOf("1B") '不包含1B字符
-            int1A = es.IndexOf("1A") '不包含1A字符
+            int1A = BitConverter.ToString(checkbytemedium).IndexOf("1A") '不包含1A字符
         End While
+        m_strSecurity9933 = BitConverter.ToString(checkbytemedium).Replace("-", "")
 
         Return gpsreturnbyte
     End Function

@@ -115,9 +115,7 @@ Partial Public Class PublicGP
                     ' in code order.
                     paraValue = cboCommandParameter.SelectedIndex
                 Case ClsGTVTGPRSTransCommand.EnumGTVTGPRSCommand.ChangeIPPortAPN
-                    ' The index is shifted by one, so the first item is sent as 1 and the second
-                    ' as 2.
-                    paraValue = cboCommandParameter.SelectedIndex + 1 ' 0 : main server ; 1 : secondary server 
+                    paraValue = cboCommandParameter.SelectedIndex ' 0 : main server ; 1 : secondary server 
                     ' A "host:5000" entry is sent as "host,5000". Every colon in the text is
                     ' replaced.
                     paraValue1 = txtCmdParValue.Text.Replace(":", ",") ' IP/Doamin Name: Port 
@@ -180,9 +178,7 @@ Partial Public Class PublicGP
                         ' This left-pads the ID with zeros to 8 characters, so ID 123 becomes
                         ' "00000123". The result is always 8 characters long.
                         identify = identify.Remove(0, conn.cID.ToString.Length)
-                        ' The port must be at most 32767, because CShort throws on larger values
-                        ' before anything is sent.
-                        SendUdp(serverIPendpoint.Address.ToString, CShort(serverIPendpoint.Port), identify, selectedCommand, conn.UserName, paraValue, paraValue1, paraValue2)
+                        SendUdp(serverIPendpoint.Address.ToString, serverIPendpoint.Port, identify, selectedCommand, conn.UserName, paraValue, paraValue1, paraValue2)
                     End If
                 Next
             Else
@@ -190,7 +186,7 @@ Partial Public Class PublicGP
                 Dim identify As String
                 identify = "00000000" + CType(cboCmdContacts.SelectedItem, MyComboItem).ID.ToString
                 identify = identify.Remove(0, CType(cboCmdContacts.SelectedItem, MyComboItem).ID.ToString.Length)
-                SendUdp(serverIPendpoint.Address.ToString, CShort(serverIPendpoint.Port), identify, selectedCommand, CType(cboCmdContacts.SelectedItem, MyComboItem).Text, paraValue, paraValue1, paraValue2)
+                SendUdp(serverIPendpoint.Address.ToString, serverIPendpoint.Port, identify, selectedCommand, CType(cboCmdContacts.SelectedItem, MyComboItem).Text, paraValue, paraValue1, paraValue2)
             End If
 
         Catch ex As Exception

@@ -193,7 +193,7 @@ Partial Public Class PublicGP
                                 If par._conn.cID = iActiveConnectionID Then
                                     _Vin = rsData.GetValue(6).ToString.Replace(",", ".")
                                     _Fuel = rsData.GetValue(7)
-                                    _Gps = rsData.GetValue(8).ToString.Replace(",", ".")
+                                    _Gps = Decimal.Parse(rsData.GetValue(8).ToString.Replace(",", "."), Globalization.CultureInfo.InvariantCulture)
                                     _CSQ = rsData.GetValue(9)
                                     _SOS = rsData.GetValue(10)
                                     _Engine = rsData.GetValue(11)
@@ -210,7 +210,7 @@ Partial Public Class PublicGP
                                     ' follows the current culture.
                                     SpeedoMeter1.Value = CInt(Speed)
                                     Compas1.Heading = Direction
-                                    BatteryLevel1.Level = _Vin
+                                    BatteryLevel1.Level = Decimal.Parse(_Vin, Globalization.CultureInfo.InvariantCulture)
                                     FuelLevel1.Level = _Fuel
                                     GpSsignal1.Level = _Gps
                                     GsMsignal1.Level = _CSQ
@@ -491,7 +491,7 @@ Partial Public Class PublicGP
                                 If par._conn.cID = iActiveConnectionID Then
                                     _Vin = rsData.GetValue(6).ToString.Replace(",", ".")
                                     _Fuel = rsData.GetValue(7)
-                                    _Gps = rsData.GetValue(8).ToString.Replace(",", ".")
+                                    _Gps = Decimal.Parse(rsData.GetValue(8).ToString.Replace(",", "."), Globalization.CultureInfo.InvariantCulture)
                                     _CSQ = rsData.GetValue(9)
                                     _SOS = rsData.GetValue(10)
                                     _Engine = rsData.GetValue(11)
@@ -506,7 +506,7 @@ Partial Public Class PublicGP
                                     ' Same half-to-even rounding as the client branch.
                                     SpeedoMeter1.Value = CInt(Speed)
                                     Compas1.Heading = Direction
-                                    BatteryLevel1.Level = _Vin
+                                    BatteryLevel1.Level = Decimal.Parse(_Vin, Globalization.CultureInfo.InvariantCulture)
                                     FuelLevel1.Level = _Fuel
                                     GpSsignal1.Level = _Gps
                                     GsMsignal1.Level = _CSQ

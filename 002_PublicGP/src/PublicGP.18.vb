@@ -128,7 +128,7 @@ Partial Public Class PublicGP
             Dim SWversion As String = reader.ReadToEnd
             reader.Close()
             If SWversion.Length > 0 Then
-                If SWversion > My.Application.Info.Version.ToString() Then
+                If New Version(SWversion.Trim) > My.Application.Info.Version Then
                     File.Delete(Application.StartupPath + "\AutoUpdate.exe")
                     client.DownloadFile("http://updates.example/updates/publicgp/AutoUpdate.exe", Application.StartupPath + "\AutoUpdate.exe")
                     Shell(Application.StartupPath + "\AutoUpdate.exe", AppWinStyle.NormalFocus)

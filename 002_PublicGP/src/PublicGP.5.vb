@@ -170,7 +170,7 @@ Partial Public Class PublicGP
                 & "FROM GPSconnections INNER JOIN GPSusers ON GPSconnections.ConnectionID = GPSusers.ID " _
                 & "LEFT OUTER JOIN GPSlog ON GPSconnections.ConnectionID = GPSlog.UserID " _
                 & "WHERE (GPSconnections.UserID = " & PGPsettings.ID & ") AND (GPSconnections.StatusID = 1) AND (GPSconnections.Active = 1) AND (GPSusers.Active = 1) " _
-                & "GROUP BY GPSlog.UserID"
+                & "GROUP BY GPSusers.ID"
         Else
             sql = "SELECT GPSusers.ID, GPSusers.DisplayName, GPSusers.StatusID, " _
                 & "GPSusers.AccountID, MAX(GPSlog.DateAndTime), GPSconnections.LineColor, GPSusers.FirstName, " _
@@ -179,7 +179,7 @@ Partial Public Class PublicGP
                 & "INNER JOIN GPSusers ON GPSconnections.ConnectionID = GPSusers.ID " _
                 & "LEFT OUTER JOIN GPSlog ON GPSconnections.ConnectionID = GPSlog.UserID " _
                 & "WHERE (GPSconnections.UserID = " & PGPsettings.ID & ") AND (GPSgroups.UserID = " & PGPsettings.ID & ") AND (GPSconnections.StatusID = 1) AND (GPSgroups.Name = @GroupName) AND (GPSconnections.Active = 1) AND (GPSusers.Active = 1) " _
-                & "GROUP BY GPSlog.UserID"
+                & "GROUP BY GPSusers.ID"
         End If
         cmd = New MySqlCommand(sql, connMySQL)
         ' The parameter is added for both queries and only the group query refers to it.

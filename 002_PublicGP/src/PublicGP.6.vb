@@ -23,7 +23,7 @@ Partial Public Class PublicGP
             sVersion = oSR.ReadToEnd()
             oSR.Close()
             If sVersion.Length > 0 Then
-                If sVersion > My.Application.Info.Version.ToString Then
+                If New Version(sVersion.Trim) > My.Application.Info.Version Then
                     Dim nAnswer As Microsoft.VisualBasic.MsgBoxResult
                     nAnswer = MsgBox("New version available!" & vbCrLf & "Your version: " & My.Application.Info.Version.ToString & vbCrLf & "Web version: " & sVersion & vbCrLf & vbCrLf & "Would you like to update?", MsgBoxStyle.Question + MsgBoxStyle.OkCancel + MsgBoxStyle.AbortRetryIgnore, "PublicGP update")
                     Select Case nAnswer
@@ -271,12 +271,12 @@ Partial Public Class PublicGP
                     End Try
                     Dim oMarker As GMapMarker_Central
                     Try
-                        ' The contact marker goes on the final point of the list, and its tooltip
-                        ' shows sTime converted back to local time.
-                        oMarker = New GMapMarker_Central(New PointLatLng(gLine.Last.Lat, gLine.Last.Lng), oContact.pboImage.Image)
+                        ' The contact marker goes on the first (newest) point of the list, and its
+                        ' tooltip shows sTime converted back to local time.
+                        oMarker = New GMapMarker_Central(New PointLatLng(gLine.First.Lat, gLine.First.Lng), oContact.pboImage.Image)
                         With oMarker
                             .Tag = oContact.cID
-                            .ToolTipText = oContact.UserName & vbCrLf & vbCrLf & "N:" & gLine.Last.Lat & vbCrLf & "E:" & gLine.Last.Lng & vbCrLf & "Time:" & CDate(sTime).ToLocalTime
+                            .ToolTipText = oContact.UserName & vbCrLf & vbCrLf & "N:" & gLine.First.Lat & vbCrLf & "E:" & gLine.First.Lng & vbCrLf & "Time:" & CDate(sTime).ToLocalTime
                         End With
                         markers.Markers.Add(oMarker)
                         oMarker = Nothing

@@ -12,9 +12,9 @@ Partial Public Class PublicGP
     ''' <summary>
     ''' Builds the byte command for enumCommand, then sends it at once in client mode or queues it
     ''' for the unit in server mode. Every failure is caught and logged, so callers never see an
-    ''' exception. iPort is Int16, so only ports up to 32767 can be passed.
+    ''' exception.
     ''' </summary>
-    Private Function SendUdp(ByVal strIPaddress As String, ByVal iPort As Int16, ByVal strID As String, ByVal enumCommand As ClsGTVTGPRSTransCommand.EnumGTVTGPRSCommand, ByVal strDisplayName As String, Optional ByVal oParameter As Object = Nothing, Optional ByVal sValue1 As String = "", Optional ByVal sValue2 As String = "") As Boolean
+    Private Function SendUdp(ByVal strIPaddress As String, ByVal iPort As Integer, ByVal strID As String, ByVal enumCommand As ClsGTVTGPRSTransCommand.EnumGTVTGPRSCommand, ByVal strDisplayName As String, Optional ByVal oParameter As Object = Nothing, Optional ByVal sValue1 As String = "", Optional ByVal sValue2 As String = "") As Boolean
         Try
 
             Dim bGprsCmd As Byte()
@@ -186,9 +186,8 @@ Partial Public Class PublicGP
                 ' Do a simple write.
                 networkStream.Write(bGprsCmd, 0, bGprsCmd.Length)
 
-                ' Wait until data is available.
-                Do
-                Loop Until networkStream.DataAvailable
+                ' Wait until data is available, at most 10 s; the Read below throws after that.
+                tcpClient.ReceiveTimeout = 10000
 
                 ' Read the NetworkStream into a byte buffer.
                 Dim bytesToRead(tcpClient.ReceiveBufferSize) As Byte
@@ -227,7 +226,7 @@ Partial Public Class PublicGP
 
     End Sub
 
-    Private Sub SendMessageUDP(ByVal server As String, ByVal port As Short, ByVal sendBytes As Byte())
+    Private Sub SendMessageUDP(ByVal server As String, ByVal port As Integer, ByVal sendBytes As Byte())
         ' UdpClient for sending data
         Dim client As New System.Net.Sockets.UdpClient()
         Try

@@ -159,7 +159,7 @@ Public Class SpeedoMeter
             Return m_tickEvery
         End Get
         Set(ByVal value As Integer)
-            If value >= max - min Then
+            If value <= 0 OrElse value >= max - min Then
                 Throw New ArgumentOutOfRangeException("value", "Please choose a smaller Value for tick distance")
             End If
             m_tickEvery = value

@@ -96,7 +96,7 @@ Public MustInherit Class ClsBaseSocket
 
                 If m_deviceProtocolType = ProtocolType.Tcp Then
 
-                    If m_socket.Connected Then
+                    If m_socket IsNot Nothing AndAlso m_socket.Connected Then
                         m_socket.Send(bytes)
                         Return True
 
