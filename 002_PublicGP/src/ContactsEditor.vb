@@ -173,6 +173,7 @@ Public Class ContactsEditor
                         cmdMySQL.ExecuteNonQuery()
                         cmdMySQL.Dispose()
                     Catch ex As Exception
+                        MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Contact add into group")
                     Finally
                         connMySQL.Close()
                     End Try
@@ -200,6 +201,7 @@ Public Class ContactsEditor
                         cmdMySQL.ExecuteNonQuery()
                         cmdMySQL.Dispose()
                     Catch ex As Exception
+                        MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Contact remove from group")
                     Finally
                         connMySQL.Close()
                     End Try
@@ -275,6 +277,7 @@ Public Class ContactsEditor
                 connectionCount = cmdMySQL.ExecuteScalar()
                 cmdMySQL.Dispose()
             Catch ex As Exception
+                Exit Sub
             Finally
                 connMySQL.Close()
             End Try
@@ -361,8 +364,7 @@ Public Class ContactsEditor
             Case MsgBoxResult.Yes
                 Dim lvw As ListViewItem
                 For Each lvw In lvwContacts.CheckedItems
-                    ' A Tag equal to the user's own ID marks the self entry. Deleting it ends the
-                    ' whole Sub, so contacts checked after it are left untouched.
+                    ' A Tag equal to the user's own ID marks the self entry.
                     If PGPsettings.ID = lvw.Tag Then
                         'delete itself
                         Dim cmdMySQL As New MySqlCommand("DELETE FROM GPSconnections WHERE (ConnectionID = " & PGPsettings.ID & " AND UserID = " & lvw.Tag & ")", connMySQL)
@@ -377,7 +379,7 @@ Public Class ContactsEditor
                         End Try
                         LoadGroups()
                         LoadConnections(cboGroups.Text)
-                        Exit Sub
+                        Continue For
                     Else
                         'delete other user in connection list
                         If PGPsettings.AccountType = clsSettings.eAccountType.Admin Then

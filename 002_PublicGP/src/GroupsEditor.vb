@@ -62,7 +62,8 @@ Public Class GroupsEditor
             connMySQL.Open()
             cmdMySQL.ExecuteNonQuery()
             cmdMySQL.Dispose()
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Add new group")
         Finally
             connMySQL.Close()
         End Try
@@ -93,7 +94,8 @@ Public Class GroupsEditor
             connMySQL.Open()
             cmdMySQL.ExecuteNonQuery()
             cmdMySQL.Dispose()
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Change group name")
         Finally
             connMySQL.Close()
         End Try
@@ -123,7 +125,8 @@ Public Class GroupsEditor
                     connMySQL.Open()
                     cmdMySQL.ExecuteNonQuery()
                     cmdMySQL.Dispose()
-                Catch
+                Catch ex As Exception
+                    MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Delete group")
                 Finally
                     connMySQL.Close()
                 End Try

@@ -45,6 +45,7 @@ Public Class PoiEditor
             cmdGPSlist.Dispose()
             rdGPSlist.Close()
         Catch ex As System.Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, Me.Text)
         Finally
             connMySQL.Close()
         End Try
@@ -89,6 +90,7 @@ Public Class PoiEditor
                             poi.Active = Not poi.Active
                             SQLCmd.Dispose()
                         Catch ex As System.Exception
+                            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Change POI activity")
                         Finally
                             connMySQL.Close()
                         End Try
@@ -110,6 +112,7 @@ Public Class PoiEditor
                             SQLCmd.ExecuteNonQuery()
                             SQLCmd.Dispose()
                         Catch ex As System.Exception
+                            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Delete POI")
                         Finally
                             connMySQL.Close()
                         End Try
@@ -137,6 +140,7 @@ Public Class PoiEditor
                     poi.PoiName = name
                     SQLCmd.Dispose()
                 Catch ex As System.Exception
+                    MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Change POI name")
                 Finally
                     connMySQL.Close()
                 End Try
@@ -168,6 +172,7 @@ Public Class PoiEditor
             SQLCmd.ExecuteNonQuery()
             SQLCmd.Dispose()
         Catch ex As System.Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "NEW POI")
         Finally
             connMySQL.Close()
         End Try
@@ -223,7 +228,7 @@ Public Class PoiEditor
                         MsgBox("Your informations are saved in 'clipboard'!" _
                         & vbCrLf & vbCrLf & "Please send to us text from 'clipboard'" _
                         & " (paste it in email body)," _
-                        & " and attach your picture at: office@poi-support.example.", vbCritical & vbApplicationModal, "POI picture change")
+                        & " and attach your picture at: office@poi-support.example.", vbCritical Or vbApplicationModal, "POI picture change")
                     Catch ah As System.Exception
                     End Try
                 End Try

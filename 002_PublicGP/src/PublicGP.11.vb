@@ -34,7 +34,7 @@ Partial Public Class PublicGP
                     paraValue = Nothing
                 Case ClsGTVTGPRSTransCommand.EnumGTVTGPRSCommand.Track_by_Interval
                     '[1,65535]
-                    If (Not String.IsNullOrEmpty(cboCommandParameter.Text)) AndAlso IsNumeric(cboCommandParameter.Text) AndAlso CInt(cboCommandParameter.Text) < 65535 AndAlso CInt(cboCommandParameter.Text) > 0 Then
+                    If (Not String.IsNullOrEmpty(cboCommandParameter.Text)) AndAlso IsNumeric(cboCommandParameter.Text) AndAlso CInt(cboCommandParameter.Text) <= 65535 AndAlso CInt(cboCommandParameter.Text) > 0 Then
                         paraValue = CInt(cboCommandParameter.Text)
                     Else
                         MsgBox("Parameter not correct!", MsgBoxStyle.Critical, "GPRS command checking")
@@ -79,7 +79,7 @@ Partial Public Class PublicGP
                     paraValue = cboCommandParameter.Text ' 0 #: Stop listen
                 Case ClsGTVTGPRSTransCommand.EnumGTVTGPRSCommand.Log_by_Interval
                     '[0,65535]
-                    If (Not String.IsNullOrEmpty(cboCommandParameter.Text)) AndAlso IsNumeric(cboCommandParameter.Text) AndAlso CInt(cboCommandParameter.Text) < 65535 AndAlso CInt(cboCommandParameter.Text) >= 0 Then
+                    If (Not String.IsNullOrEmpty(cboCommandParameter.Text)) AndAlso IsNumeric(cboCommandParameter.Text) AndAlso CInt(cboCommandParameter.Text) <= 65535 AndAlso CInt(cboCommandParameter.Text) >= 0 Then
                         paraValue = CInt(cboCommandParameter.Text)
                     Else
                         MsgBox("Parameter not correct!", MsgBoxStyle.Critical, "GPRS command checking")
@@ -87,7 +87,7 @@ Partial Public Class PublicGP
                     End If
                 Case ClsGTVTGPRSTransCommand.EnumGTVTGPRSCommand.Time_Zone
                     '[-3276732767]. Default: 800 
-                    If (Not String.IsNullOrEmpty(cboCommandParameter.Text)) AndAlso IsNumeric(cboCommandParameter.Text) AndAlso CInt(cboCommandParameter.Text) < 32769 AndAlso CInt(cboCommandParameter.Text) > -32769 Then
+                    If (Not String.IsNullOrEmpty(cboCommandParameter.Text)) AndAlso IsNumeric(cboCommandParameter.Text) AndAlso CInt(cboCommandParameter.Text) < 32768 AndAlso CInt(cboCommandParameter.Text) > -32768 Then
                         paraValue = CInt(cboCommandParameter.Text)
                     Else
                         MsgBox("Parameter not correct!", MsgBoxStyle.Critical, "GPRS command checking")
@@ -145,7 +145,7 @@ Partial Public Class PublicGP
                     paraValue = Nothing
                 Case ClsGTVTGPRSTransCommand.EnumGTVTGPRSCommand.Heartbeat
                     '[1,65535]
-                    If (Not String.IsNullOrEmpty(cboCommandParameter.Text)) AndAlso IsNumeric(cboCommandParameter.Text) AndAlso CInt(cboCommandParameter.Text) < 65535 AndAlso CInt(cboCommandParameter.Text) >= 0 Then
+                    If (Not String.IsNullOrEmpty(cboCommandParameter.Text)) AndAlso IsNumeric(cboCommandParameter.Text) AndAlso CInt(cboCommandParameter.Text) <= 65535 AndAlso CInt(cboCommandParameter.Text) >= 0 Then
                         paraValue = CInt(cboCommandParameter.Text)
                     Else
                         MsgBox("Parameter not correct!", MsgBoxStyle.Critical, "GPRS command checking")

@@ -419,10 +419,9 @@ Partial Public Class PublicGP
                                         Catch ex As Exception
                                             ExLogger("PublicGP_GPSupdate2_SQLite", Err, ex)
                                         End Try
-
-                                        dreader.Close()
-                                        dreader = Nothing
                                     End If
+                                    dreader.Close()
+                                    dreader = Nothing
 
                                 Catch ex As Exception
                                     ExLogger("PublicGP_GPSupdate3_SQLite", Err, ex)

@@ -193,7 +193,8 @@ Partial Public Class PublicGP
 
                     objects.Markers.Add(objMarker)
                     objMarker = Nothing
-                Catch
+                Catch ex As Exception
+                    ExLogger("PublicGP_POIupdate", Err, ex)
                 Finally
                     'closing connection
                     connMySQL.Close()
@@ -265,7 +266,9 @@ Partial Public Class PublicGP
 
             'Dispose resources
             rUpdate.Dispose()
-        Catch
+        Catch ex As Exception
+            ExLogger("PublicGP_btnIPrefresh_Click", Err, ex)
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "PublicGP")
         Finally
             'closing connection
             connMySQL.Close()
@@ -365,8 +368,8 @@ Partial Public Class PublicGP
                 myRpt.Show()
 
 
-            Catch
-
+            Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation, "PublicGP")
             End Try
 
 
@@ -429,8 +432,8 @@ Partial Public Class PublicGP
                 myRpt.Show()
 
 
-            Catch
-
+            Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation, "PublicGP")
             End Try
 
 

@@ -102,7 +102,8 @@ Partial Public Class PublicGP
                 frm.CrystalReportViewer1.ReportSource = rpBalance
                 frm.Text = frm.Text & " - " & Me.Text
                 frm.Show()
-            Catch
+            Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation, "PublicGP")
             End Try
         Catch ex As Exception
             MsgBox("Crystal Reports not installed on this machine.")
@@ -157,7 +158,8 @@ Partial Public Class PublicGP
                 frm.CrystalReportViewer1.ReportSource = rpBalance
                 frm.Text = frm.Text & " - " & Me.Text
                 frm.Show()
-            Catch
+            Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation, "PublicGP")
             End Try
         Catch ex As Exception
             MsgBox("Crystal Reports not installed on this machine.")
@@ -287,6 +289,7 @@ Partial Public Class GMapMarkerCircle
             ' The rectangle is centred on LocalPosition, and integer division drops half a pixel
             ' on odd sizes.
             g.FillEllipse(b, New Rectangle(LocalPosition.X - drawingSize.Width \ 2, LocalPosition.Y - drawingSize.Height \ 2, drawingSize.Width, drawingSize.Height))
+            b.Dispose()
         End If
 
         g.DrawEllipse(Pen, New Rectangle(LocalPosition.X - drawingSize.Width \ 2, LocalPosition.Y - drawingSize.Height \ 2, drawingSize.Width, drawingSize.Height))

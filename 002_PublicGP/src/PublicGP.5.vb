@@ -246,7 +246,7 @@ Partial Public Class PublicGP
                                 ' only when a last update time was found.
                                 If dtContactLastUpdate > Nothing Then
                                     Try
-                                        Dim tsTimeSpan As TimeSpan = DateTime.Now.Subtract(dtContactLastUpdate)
+                                        Dim tsTimeSpan As TimeSpan = DateTime.UtcNow.Subtract(dtContactLastUpdate)
                                         ' Online means the last update is under 12 hours old:
                                         ' 11h59m gives online, 12h00m gives offline, and anything
                                         ' a day or more old gives Days > 0 and offline.
@@ -270,7 +270,7 @@ Partial Public Class PublicGP
                         Else
                             If dtContactLastUpdate > Nothing Then
                                 Try
-                                    Dim tsTimeSpan As TimeSpan = DateTime.Now.Subtract(dtContactLastUpdate)
+                                    Dim tsTimeSpan As TimeSpan = DateTime.UtcNow.Subtract(dtContactLastUpdate)
                                     If tsTimeSpan.Days = 0 And tsTimeSpan.Hours < 12 Then
                                         .Status = Connection.eStatus.ONline
                                         .Selected = True

@@ -198,6 +198,7 @@ Partial Public Class PublicGP
                 ' adjacent in the file.
                 For Each sFileName As String In ofd.FileNames
                     Using sr As New StreamReader(sFileName)
+                        sFromTime = ""
                         gLine = New List(Of PointLatLng)
                         nConnection = 0
                         nLastConnection = 0
@@ -238,6 +239,8 @@ Partial Public Class PublicGP
                 dtpToTime.Value = CDate(sFromTime).ToLocalTime
                 GMapControl1.ZoomAndCenterRoutes(routes.Id)
             Catch ex As Exception
+                ExLogger("PublicGP_mnuImportFromFile_Click", Err, ex)
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation, "PublicGP")
             End Try
         End If
         Cursor = Cursors.Default

@@ -164,6 +164,7 @@ Partial Public Class PublicGP
                     End With
                     If Not alTrackerCommands.Contains(clTC) Then alTrackerCommands.Add(clTC)
             End Select
+            Return True
         Catch ex As Exception
             AddToGPRSinfo("Error:" & ex.Message)
             ExLogger("PublicGP_SendUdp", Err, ex)
@@ -191,10 +192,10 @@ Partial Public Class PublicGP
 
                 ' Read the NetworkStream into a byte buffer.
                 Dim bytesToRead(tcpClient.ReceiveBufferSize) As Byte
-                networkStream.Read(bytesToRead, 0, tcpClient.ReceiveBufferSize)
+                Dim bytesRead As Integer = networkStream.Read(bytesToRead, 0, tcpClient.ReceiveBufferSize)
 
                 Dim str As String
-                str = System.Text.Encoding.ASCII.GetString(bytesToRead)
+                str = System.Text.Encoding.ASCII.GetString(bytesToRead, 0, bytesRead)
                 MsgBox(str)
 
                 tcpClient.Close()
@@ -211,7 +212,9 @@ Partial Public Class PublicGP
                 End If
             End If
         Catch ex As Exception
-
+            ExLogger("PublicGP_SendTcp", Err, ex)
+        Finally
+            tcpClient.Close()
         End Try
     End Function
 
@@ -231,12 +234,13 @@ Partial Public Class PublicGP
         Dim client As New System.Net.Sockets.UdpClient()
         Try
             ' Send the message asynchronously and wait in a simple loop until the messageSent boolean is set.
+            messageSent = False
             client.BeginSend(sendBytes, sendBytes.Length, server, port, New AsyncCallback(AddressOf Me.SendCallback), client)
             ' Blocks the caller in 100 ms steps until SendCallback sets messageSent.
             While Not messageSent
                 Thread.Sleep(100)
             End While
-
+            client.Close()
         Catch ex As Exception
             AddToGPRSinfo("Error:" & ex.Message)
             ExLogger("PublicGP_SendMessageUDP", Err, ex)

@@ -153,7 +153,7 @@ Partial Public Class PublicGP
                     sEnDeDataStream = "Command not supported!"
                 Case Else
                     Dim sData As String = BitConverter.ToString(receiveBytes, 13, receiveBytes.Length - 17)
-                    If Not CBool(sData) Then
+                    If Not CBool(sData.Substring(0, 2)) Then
                         sEnDeDataStream = "Failure!"
                     Else
                         sEnDeDataStream = "Success!"
