@@ -7,6 +7,9 @@ Imports PublicGP
 ''' </summary>
 Public Class EditorTests
 
+    ''' <summary>The version file that the web server stand-in serves to the update check.</summary>
+    Private Shared ReadOnly VersionFile As String = Path.Combine(Db.Root, "stubs", "WebServer", "www", "updates", "publicgp", "version.dat")
+
     Public Sub New()
         Db.Seed()
     End Sub
@@ -240,9 +243,8 @@ Public Class EditorTests
 
     <Fact>
     Public Sub CheckForUpdatesWithTheInstalledVersionSaysItIsTheLatest()
-        Dim version = Path.Combine(Db.Root, "stubs", "WebServer", "www", "updates", "publicgp", "version.dat")
         ' The file may end with a line break.
-        File.WriteAllText(version, "1.0.0.0" & vbCrLf)
+        File.WriteAllText(VersionFile, "1.0.0.0" & vbCrLf)
         Try
             Using frm = Db.OpenMainWindow(), dlg As New Dialogs
                 frm.mnuCheckForUpdates.PerformClick()
@@ -250,14 +252,13 @@ Public Class EditorTests
                 frm.Close()
             End Using
         Finally
-            File.WriteAllText(version, "1.0.1.0")
+            File.WriteAllText(VersionFile, "1.0.1.0")
         End Try
     End Sub
 
     <Fact>
     Public Sub CheckForUpdatesWithoutTheServersVersionReportsTheProblem()
-        Dim version = Path.Combine(Db.Root, "stubs", "WebServer", "www", "updates", "publicgp", "version.dat")
-        File.Move(version, version & ".off")
+        File.Move(VersionFile, VersionFile & ".off")
         Try
             Using frm = Db.OpenMainWindow(), dlg As New Dialogs
                 frm.mnuCheckForUpdates.PerformClick()
@@ -265,7 +266,7 @@ Public Class EditorTests
                 frm.Close()
             End Using
         Finally
-            File.Move(version & ".off", version)
+            File.Move(VersionFile & ".off", VersionFile)
         End Try
     End Sub
 

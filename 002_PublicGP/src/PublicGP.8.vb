@@ -213,7 +213,6 @@ Partial Public Class PublicGP
             End If
         Catch ex As Exception
             ExLogger("PublicGP_SendTcp", Err, ex)
-        Finally
             tcpClient.Close()
         End Try
     End Function
