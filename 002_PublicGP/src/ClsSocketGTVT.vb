@@ -769,10 +769,11 @@ Public Class ClsSocketGTVT
             m_challengeRng.GetBytes(gpsreturnbyte)
             ReDim checkbytemedium(7)
             CalcCheckCode(checkbytemedium, gpsreturnbyte, 8, &H53A6I)
-            int1B = BitConverter.ToString(checkbytemedium).IndexOf("1B") '不包含1B字符
-            int1A = BitConverter.ToString(checkbytemedium).IndexOf("1A") '不包含1A字符
+            es = BitConverter.ToString(checkbytemedium)
+            int1B = es.IndexOf("1B") '不包含1B字符
+            int1A = es.IndexOf("1A") '不包含1A字符
         End While
-        m_strSecurity9933 = BitConverter.ToString(checkbytemedium).Replace("-", "")
+        m_strSecurity9933 = es.Replace("-", "")
 
         Return gpsreturnbyte
     End Function

@@ -377,8 +377,6 @@ Public Class ContactsEditor
                         Finally
                             connMySQL.Close()
                         End Try
-                        LoadGroups()
-                        LoadConnections(cboGroups.Text)
                         Continue For
                     Else
                         'delete other user in connection list
