@@ -34,11 +34,9 @@ Public Class Compas
 
         Dim Thick As Short = 5
         Dim G As Graphics = CreateGraphics()
-        Dim AnyPen As New Pen(Color.Black, Thick)
         Dim NorthPen As New Pen(Color.Crimson, Thick + 1)
         Dim OtherPen As New Pen(Color.Black, Thick + 1)
         Dim BS As New SolidBrush(Color.Black)
-        Dim DS As New SolidBrush(Color.Black)
         Dim NS As New SolidBrush(Color.Chocolate)
 
         ' Letter circle radius, leaving a 12.5 px margin each side; width 125 gives 50.
@@ -65,11 +63,9 @@ Public Class Compas
         G.DrawString(String.Format("{0,3:000}°", Heading), Font, BS, 0, 0)
         G.DrawString(String.Format("{0,4:0000}m", Altitude), Font, BS, 0, Height - 3 * f)
         G.Dispose()
-        AnyPen.Dispose()
         NorthPen.Dispose()
         OtherPen.Dispose()
         BS.Dispose()
-        DS.Dispose()
         NS.Dispose()
     End Sub
 

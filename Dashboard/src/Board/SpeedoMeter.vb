@@ -13,10 +13,7 @@ Public Class SpeedoMeter
     Private min As Integer
     Private max As Integer
     Private m_value As Integer
-    ''' <summary>
-    ''' Degrees-to-radians factor, equal to pi / 180.
-    ''' </summary>
-    Private Const toradMagic As Double = 0.017453292519943295
+    Private Const degreeToRadian As Double = Math.PI / 180
 
 #End Region
 
@@ -179,23 +176,23 @@ Public Class SpeedoMeter
         ' The ellipse is 1.2 times the control height, so its lower part falls outside the control
         ' and only the upper dial shows. With Height 100, the rect is 120 high and the center sits
         ' at Y 65.
-        Dim serfaceRect As New Rectangle(5, 5, Width - 10, CInt(Math.Truncate(Height * 1.2)))
+        Dim surfaceRect As New Rectangle(5, 5, Width - 10, CInt(Math.Truncate(Height * 1.2)))
 
         ' Compute center point and radius
-        Dim center As New Point(serfaceRect.Left + (serfaceRect.Width \ 2), serfaceRect.Top + (serfaceRect.Height \ 2))
-        Dim radiusX = serfaceRect.Width \ 2
-        Dim radiusY = serfaceRect.Height \ 2
+        Dim center As New Point(surfaceRect.Left + (surfaceRect.Width \ 2), surfaceRect.Top + (surfaceRect.Height \ 2))
+        Dim radiusX = surfaceRect.Width \ 2
+        Dim radiusY = surfaceRect.Height \ 2
 
         Dim angle As Double
 
         'Draw Background
         Using backBrush As Brush = New SolidBrush(m_scaleBackground)
-            e.Graphics.FillEllipse(backBrush, serfaceRect)
+            e.Graphics.FillEllipse(backBrush, surfaceRect)
         End Using
 
         'Draw 3D Effect
         Using border As New Pen(ControlPaint.Light(m_scaleBackground), 3)
-            e.Graphics.DrawEllipse(border, serfaceRect)
+            e.Graphics.DrawEllipse(border, surfaceRect)
         End Using
 
         'Overall ticks
@@ -278,7 +275,7 @@ Public Class SpeedoMeter
 
     'Convert degree to radiant
     Private Shared Function ToRad(ByVal degree As Double) As Double
-        Return degree * toradMagic
+        Return degree * degreeToRadian
     End Function
 #End Region
 End Class
