@@ -30,12 +30,12 @@ Friend Module Db
     End Function
 
     ''' <summary>
-    ''' Loads 002_PublicGP/db/seed.sql again, so each test starts from the same rows.
+    ''' Loads PublicGP/db/seed.sql again, so each test starts from the same rows.
     ''' </summary>
     Public Sub Seed()
         Using c As New MySqlConnection(modServerMySQL.conn)
             c.Open()
-            Dim script As New MySqlScript(c, File.ReadAllText(Path.Combine(Root, "002_PublicGP", "db", "seed.sql")))
+            Dim script As New MySqlScript(c, File.ReadAllText(Path.Combine(Root, "PublicGP", "db", "seed.sql")))
             script.Execute()
         End Using
     End Sub
