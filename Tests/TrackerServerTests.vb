@@ -385,8 +385,8 @@ Public Class TrackerServerTests
                 ' A batch command goes, then again on each of its three retries.
                 Dim command = Text.Encoding.ASCII.GetString(ClsGTVTGPRSTransCommand.GetSNIMEI("00001003"))
                 server.m_timRetryCommand.Interval = 100
-                server.addBanchCommand(command, "")
-                server.sendBanchCommand()
+                server.addBatchCommand(command, "")
+                server.sendBatchCommand()
                 For i = 1 To 4
                     Assert.Equal(Ascii(command), Packet(stream))
                 Next

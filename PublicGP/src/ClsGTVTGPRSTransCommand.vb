@@ -293,8 +293,7 @@ Public Class ClsGTVTGPRSTransCommand
     End Function
 
     Public Shared Function MovementAlarm(ByVal id As String, ByVal side As EnumMovementAlarm) As Byte()
-        Dim side1 As Byte = side
-        Return getServerToTerminalCommand(id, EnumGTVTGPRSCommand.Movement_Alarm, New Byte() {side1})
+        Return getServerToTerminalCommand(id, EnumGTVTGPRSCommand.Movement_Alarm, New Byte() {side})
     End Function
 
     Public Shared Function Output_Control_Limited_Below10kmh_VT300(ByVal id As String, ByVal output As EnumOutput) As Byte()
@@ -414,9 +413,7 @@ Public Class ClsGTVTGPRSTransCommand
         Return getServerToTerminalCommand(id, EnumGTVTGPRSCommand.Heartbeat, data)
     End Function
     Public Shared Function Initialization(ByVal id As String) As Byte()
-        Dim data() As Byte
-        data = New Byte() {}
-        Return getServerToTerminalCommand(id, EnumGTVTGPRSCommand.Initialization, data)
+        Return getServerToTerminalCommand(id, EnumGTVTGPRSCommand.Initialization, New Byte() {})
     End Function
 
 

@@ -7,7 +7,7 @@ Friend Class ClsMT88GPRSTransCommand
 
     Public Shared Function getServerToTerminalCommand(ByVal id As String, ByVal command As String, ByVal data() As Byte) As Byte()
         ' The flag is a random byte from 65 to 121, because Random.Next excludes its upper bound.
-        Dim startflag As Byte() = New Byte() {CInt(rnd.Next(65, 122))}
+        Dim startflag As Byte() = New Byte() {rnd.Next(65, 122)}
         Dim delimiter As Byte() = New Byte() {44}
         Dim commandstr As Byte()
 
@@ -34,9 +34,9 @@ Friend Class ClsMT88GPRSTransCommand
     Public Shared Function getServerToTerminalCommand(ByVal strflg As String, ByVal id As String, ByVal command As String, ByVal data As String) As String
         Dim commandstr As String
         If data.Length > 0 Then
-            commandstr &= (&H2C).ToString("X2") & id & (&H2C).ToString("X2") & command & (&H2C).ToString("X2") & data
+            commandstr = (&H2C).ToString("X2") & id & (&H2C).ToString("X2") & command & (&H2C).ToString("X2") & data
         Else
-            commandstr &= (&H2C).ToString("X2") & id & (&H2C).ToString("X2") & command
+            commandstr = (&H2C).ToString("X2") & id & (&H2C).ToString("X2") & command
         End If
         Dim len As Integer = commandstr.Length + 5
         Dim lenstr As String = len.ToString
@@ -76,20 +76,6 @@ Friend Class ClsMT88GPRSTransCommand
         Array.Copy(bytes1, result, bytes1.Length)
         Array.Copy(bytes2, 0, result, bytes1.Length, bytes2.Length)
         Return result
-    End Function
-
-    Private Shared Function PadBytes(ByVal origin As Byte(), ByVal padlen As Integer, ByVal padvalue As Byte) As Byte()
-        If origin.Length >= padlen Then
-            Return origin
-        Else
-            Dim padresult As Byte() = New Byte(padlen - 1) {}
-            For i As Integer = 0 To padresult.Length - 1
-                padresult(i) = padvalue
-
-            Next
-            Array.Copy(origin, padresult, origin.Length)
-            Return padresult
-        End If
     End Function
 
 End Class

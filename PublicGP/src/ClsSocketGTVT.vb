@@ -30,21 +30,16 @@ Public Class ClsSocketGTVT
         Public sb As New System.Text.StringBuilder
     End Class 'StateObject
 
-    Protected m_rnd As New Random
     Private Shared ReadOnly m_challengeRng As RandomNumberGenerator = RandomNumberGenerator.Create()
 
-    Private m_BanchCommandList As New ArrayList '批量下命令列表
+    Private m_BatchCommandList As New ArrayList '批量下命令列表
     Public m_timCommandTimeout As System.Timers.Timer
     Public m_timAfterOnlineSend9933 As System.Timers.Timer
     Public m_timRetryCommand As System.Timers.Timer
 
-    Protected m_bolReturnOK As Boolean = False
-    Protected m_lockobj As New Object
-    Protected m_resetevent As Threading.ManualResetEvent
     Private m_sendlockobj As New Object '不能交叉发送命令
 
     Private m_bolOnLine As Boolean = False
-    Private m_banchcommandparam As String = "|"
     Private m_cmd As Byte()
     Private m_strTrackerName As String = ""  '设置追踪器别名
     Private m_strVehicleID As String = ""
@@ -61,30 +56,21 @@ Public Class ClsSocketGTVT
     Private m_bolalreadyClearMemory As Boolean = False  '已发送清除缓存指令
     Private m_uiCulture As String = "en-US"
     Private m_securityCheckTimes As Integer = 1  '9933校验总次数，默认为最初一次为1
-    Private m_intPictureRegetTimes As Integer = 0  '单照片重发总次数
     Private m_protocoltype As ProtocolType = ProtocolType.Udp
-    Private m_bolstoppicturecommand As Boolean = False
     Private m_strDeleteImageNames() As String = {}
 
 #Region "Event"
     Private EvnCommandResponse As SocketTransPackage.ClsBaseSocket.DeleCommandResponse
-    Private EvnCommandTimeout As SocketTransPackage.ClsBaseSocket.DeleCommandTimeout
-    Private EvnResponseInterval As SocketTransPackage.ClsBaseSocket.DeleReponseInterval
-    Private EvnResponseSNIMEI As SocketTransPackage.ClsBaseSocket.DeleDeviceInfo
-    Private EvnTrackerOffline As SocketTransPackage.ClsBaseSocket.DeleOffline
-    Private EvnTrackerOnline As SocketTransPackage.ClsBaseSocket.DeleOnline
-    Private EvnTransferData As SocketTransPackage.ClsBaseSocket.DeleTransferData
-    Private EvnUploadProcess As SocketTransPackage.ClsBaseSocket.DeleUploadProcess
 #End Region
 
 #Region "属性"
 
-    Public Property BanchCommandList() As ArrayList
+    Public Property BatchCommandList() As ArrayList
         Set(ByVal value As ArrayList)
-            m_BanchCommandList = value
+            m_BatchCommandList = value
         End Set
         Get
-            Return m_BanchCommandList
+            Return m_BatchCommandList
         End Get
     End Property
     Public Property DeleteImageNames() As String()
@@ -221,39 +207,35 @@ Public Class ClsSocketGTVT
             m_strLeft = m_strReceived
             Exit Sub
         End If
-        Dim int5024 As Integer = m_strReceived.IndexOf("2424")
-        If int5024 = -1 Then
+        Dim intPackageStart As Integer = m_strReceived.IndexOf("2424")
+        If intPackageStart = -1 Then
             m_strLeft = m_strReceived
             Exit Sub
         End If
         Dim bolKeepLoop As Boolean = True
-        Dim intReadtimes As Integer = 0
         ' A packet cut off by the end of this read waits in m_strLeft for the rest.
-        If m_strReceived.Length < int5024 + 8 OrElse m_strReceived.Length < int5024 + Integer.Parse(m_strReceived.Substring(int5024 + 4, 4), Globalization.NumberStyles.HexNumber) * 2 Then
-            m_strLeft = m_strReceived.Substring(int5024)
+        If m_strReceived.Length < intPackageStart + 8 OrElse m_strReceived.Length < intPackageStart + Integer.Parse(m_strReceived.Substring(intPackageStart + 4, 4), Globalization.NumberStyles.HexNumber) * 2 Then
+            m_strLeft = m_strReceived.Substring(intPackageStart)
             Exit Sub
         End If
-        Dim intLimit As Integer = Integer.Parse(m_strReceived.Substring(int5024 + 4, 4), Globalization.NumberStyles.HexNumber)
-        Dim packagestring As String = m_strReceived.Substring(int5024, intLimit * 2)
+        Dim intLimit As Integer = Integer.Parse(m_strReceived.Substring(intPackageStart + 4, 4), Globalization.NumberStyles.HexNumber)
+        Dim packagestring As String = m_strReceived.Substring(intPackageStart, intLimit * 2)
         AnalyseOnePackage(packagestring)
-        int5024 = m_strReceived.IndexOf("2424", int5024 + intLimit * 2)
-        Do While int5024 <> -1 AndAlso m_strReceived.Length > int5024 AndAlso bolKeepLoop ' the further packets of this read
-            intReadtimes += 1
-            Dim intend As Integer = m_strReceived.IndexOf("0D0A", int5024)
+        intPackageStart = m_strReceived.IndexOf("2424", intPackageStart + intLimit * 2)
+        Do While intPackageStart <> -1 AndAlso m_strReceived.Length > intPackageStart AndAlso bolKeepLoop ' the further packets of this read
+            Dim intend As Integer = m_strReceived.IndexOf("0D0A", intPackageStart)
             If intend = -1 Then  '数据不全，直接分析完成，将剩余数据保留
-                m_strLeft = m_strReceived.Substring(int5024, m_strReceived.Length - int5024)
+                m_strLeft = m_strReceived.Substring(intPackageStart, m_strReceived.Length - intPackageStart)
                 bolKeepLoop = False
             Else '包完整
                 If (m_protocoltype = ProtocolType.Udp) Then
-                    Dim int5024Len As Integer = 2 + (intend - int5024) / 2
-                    Dim totallen As Integer = Integer.Parse(m_strReceived.Substring(int5024 + 4, 4), Globalization.NumberStyles.HexNumber)
-                    If (m_strReceived.Length >= (int5024 + (totallen * 2))) Then '分析完此数据包
-                        Dim data = m_strReceived.Substring(int5024, totallen * 2)
+                    Dim totallen As Integer = Integer.Parse(m_strReceived.Substring(intPackageStart + 4, 4), Globalization.NumberStyles.HexNumber)
+                    If (m_strReceived.Length >= (intPackageStart + (totallen * 2))) Then '分析完此数据包
+                        Dim data = m_strReceived.Substring(intPackageStart, totallen * 2)
                         AnalyseOnePackage(data)
-                        int5024 = m_strReceived.IndexOf("2424", int5024 + (totallen * 2))
-                        Dim package() As Byte = HexStringToBytes(data)
+                        intPackageStart = m_strReceived.IndexOf("2424", intPackageStart + (totallen * 2))
                     Else '数据包不完整
-                        m_strLeft = m_strReceived.Substring(int5024, m_strReceived.Length - int5024)
+                        m_strLeft = m_strReceived.Substring(intPackageStart, m_strReceived.Length - intPackageStart)
                         bolKeepLoop = False
                     End If
                 End If
@@ -262,7 +244,6 @@ Public Class ClsSocketGTVT
     End Sub
 
     Private Sub AnalyseOnePackage(ByVal package As String)
-        Dim totallen As Integer = Integer.Parse(package.Substring(0, 4), Globalization.NumberStyles.HexNumber)
         Dim vehicleid As String = package.Substring(8, 14).ToUpper
         Dim trackerid As String = vehicleid.TrimEnd("F"c)
         m_strVehicleID = (trackerid)
@@ -287,27 +268,14 @@ Public Class ClsSocketGTVT
                     End If
                 End If
             Case "9001"  '9001自定义指令
-                Dim param As String = Encoding.ASCII.GetString(HexStringToBytes(data))
-                Dim strArray As String() = param.Split(","c)
-
                 m_timCommandTimeout.Stop()
-                If strArray.Length = 3 Then
-                End If
             Case "9002"  '关机
                 m_timCommandTimeout.Stop()
-                If data.Length > 0 AndAlso data.Length < 8 Then
-                    Dim lonInterval As Integer = Integer.Parse(data, Globalization.NumberStyles.HexNumber)
-                End If
             Case "9003"  '设置sim卡号和IMEI卡串号
                 m_timCommandTimeout.Stop()
-                If data.Length = 64 Then
-                    Dim imei As String = Encoding.ASCII.GetString(HexStringToBytes(data.Substring(0, 32))).TrimEnd(New Char())
-                    Dim simid As String = Encoding.ASCII.GetString(HexStringToBytes(data.Substring(32, 32))).TrimEnd(New Char())
-                End If
 
             Case "9016"  '返回离线：用于普通追踪器
-                Dim strrandom As String = data.Substring(0, 2)
-                m_devicerandom = Convert.ToByte(strrandom, 16)
+                m_devicerandom = Convert.ToByte(data.Substring(0, 2), 16)
                 m_pcrandom = 0
                 Dim intlength As Integer = Integer.Parse(data.Substring(4, 8), Globalization.NumberStyles.HexNumber)
 
@@ -321,17 +289,13 @@ Public Class ClsSocketGTVT
                 senddata(0) = m_devicerandom
                 senddata(1) = m_pcrandom
                 senddata(3) = 1
-                Dim bytelogcommand As Byte() = senddata
-                Dim bys40 As Byte() = ClsGTVTGPRSTransCommand.getServerToTerminalCommand(m_strVehicleID, ClsGTVTGPRSTransCommand.EnumGTVTGPRSCommand.Read_Logged_Data, bytelogcommand)
-                SendCommand(bys40)
+                SendCommand(ClsGTVTGPRSTransCommand.getServerToTerminalCommand(m_strVehicleID, ClsGTVTGPRSTransCommand.EnumGTVTGPRSCommand.Read_Logged_Data, senddata))
 
             Case "9933"  '安全指令返回
                 If data.Length <> 16 Then
                     '解析GPS数据包
                     If data.Length = 80 Then
                         Dim trackerrandomid As String = data.Substring(0, 16)
-                        Dim simid As String = Encoding.ASCII.GetString(HexStringToBytes(data.Substring(16, 32)))
-                        Dim imei As String = Encoding.ASCII.GetString(HexStringToBytes(data.Substring(48, 32)))
                         If trackerrandomid <> m_strSecurity9933 Then
                             If m_intSend9933Times > m_securityCheckTimes Then
                                 '超过一定次数，关闭
@@ -428,7 +392,7 @@ Public Class ClsSocketGTVT
         Catch ex As Exception
         End Try
         If read > 0 Then
-            rwlocktimer.AcquireWriterLock(TimeSpan.FromSeconds(CDbl(10)))
+            rwlocktimer.AcquireWriterLock(TimeSpan.FromSeconds(10))
             m_inttimer = 0
             rwlocktimer.ReleaseWriterLock()
             Dim package(read - 1) As Byte
@@ -471,13 +435,13 @@ Public Class ClsSocketGTVT
         Dim k As Short = 0
         counter = 8
         While counter > 0
-            If Convert.ToBoolean(32768 And k) = True Then
+            If Convert.ToBoolean(32768 And k) Then
                 k <<= 1
                 k = k Xor 4129
             Else
                 k <<= 1
             End If
-            If Convert.ToBoolean(newdata8 And 128) = True Then   ''最高位为1？
+            If Convert.ToBoolean(newdata8 And 128) Then   ''最高位为1？
                 k = (k Xor 4129) ''多项式4129对此位进行计算
             End If
             newdata8 <<= 1
@@ -493,7 +457,7 @@ Public Class ClsSocketGTVT
         Dim counter As Byte
         Dim k As Short
         Dim num As Integer
-        Dim limit As Byte
+        Dim index As Byte
 
         Dim Key1 As Byte = CType((tw_EncryptCode >> 8), Byte)
         Dim Key2 As Byte = CType((tw_EncryptCode And 255), Byte)
@@ -501,15 +465,15 @@ Public Class ClsSocketGTVT
         count = 0
 
         num = 0
-        limit = 0
-        While limit < tb_Len
-            If (limit And 1) = 0 Then
-                num = (num + (Key1 Xor tb_SouBuf(limit))) And &HFFFF
+        index = 0
+        While index < tb_Len
+            If (index And 1) = 0 Then
+                num = (num + (Key1 Xor tb_SouBuf(index))) And &HFFFF
             Else
                 num = (num << 4) And &HFFFF
-                num = (num + CType((Key2 + CInt(tb_SouBuf(limit))) And 255, Byte)) And &HFFFF
+                num = (num + CType((Key2 + CInt(tb_SouBuf(index))) And 255, Byte)) And &HFFFF
             End If
-            limit += 1
+            index += 1
         End While
 
         count += 1
@@ -561,7 +525,7 @@ Public Class ClsSocketGTVT
 
         counter = 0
         While counter < tb_Len
-            If Convert.ToBoolean(counter And 1) = True Then
+            If Convert.ToBoolean(counter And 1) Then
                 k = CalVal(k, tb_SouBuf(counter))
             End If
             counter += 1
@@ -633,28 +597,26 @@ Public Class ClsSocketGTVT
     End Sub
 
     '发送批量命令
-    Public Sub addBanchCommand(ByVal command As String, ByVal param As String)
+    Public Sub addBatchCommand(ByVal command As String, ByVal param As String)
         Dim cmd As New CommandObject(command, param)
-        m_BanchCommandList.Add(cmd)
+        m_BatchCommandList.Add(cmd)
     End Sub
 
     '批量下命令操作
-    Public Sub sendBanchCommand()
-        If (m_BanchCommandList.Count > 0) Then
+    Public Sub sendBatchCommand()
+        If (m_BatchCommandList.Count > 0) Then
 
-            Dim cmd As CommandObject = TryCast(m_BanchCommandList(0), CommandObject)
+            Dim cmd As CommandObject = TryCast(m_BatchCommandList(0), CommandObject)
 
             SendCommand(cmd.command, 3)
-            m_banchcommandparam = cmd.param
-            m_BanchCommandList.RemoveAt(0)
+            m_BatchCommandList.RemoveAt(0)
 
         End If
     End Sub
 
     '清除缓存指令的发送，9933不爱正确以及准备上报时调用
     Private Sub sendClearMemoryCommand()
-        Dim pp() As Byte = {}
-        Dim command As Byte() = ClsGTVTGPRSTransCommand.getServerToTerminalCommand(m_strVehicleID, ClsGTVTGPRSTransCommand.EnumGTVTGPRSCommand.Format, pp)
+        Dim command As Byte() = ClsGTVTGPRSTransCommand.getServerToTerminalCommand(m_strVehicleID, ClsGTVTGPRSTransCommand.EnumGTVTGPRSCommand.Format, New Byte() {})
         SendCommand(command, False, False)
     End Sub
 
@@ -714,8 +676,7 @@ Public Class ClsSocketGTVT
 
     Public Sub stopPictureCommand()
 
-        clearBanchCommand()
-        m_bolstoppicturecommand = True
+        clearBatchCommand()
     End Sub
 
     '定时器时间已到，表示命令超时
@@ -741,8 +702,8 @@ Public Class ClsSocketGTVT
         End If
     End Sub
 
-    Public Sub clearBanchCommand()
-        m_BanchCommandList.Clear()
+    Public Sub clearBatchCommand()
+        m_BatchCommandList.Clear()
     End Sub
 
     Private Sub timerafteronlinesend9933_tick(ByVal sender As Object, ByVal e As ElapsedEventArgs)
@@ -753,36 +714,36 @@ Public Class ClsSocketGTVT
     End Sub
 
     Private Function genSecurityByte() As Byte()
-        Dim gpsreturnbyte(7) As Byte
+        Dim challengeBytes(7) As Byte
         If m_strBase9933 <> "" Then
             Return HexStringToBytes(m_strBase9933)
         End If
-        m_challengeRng.GetBytes(gpsreturnbyte)
+        m_challengeRng.GetBytes(challengeBytes)
         Dim checkbytemedium(7) As Byte
-        CalcCheckCode(checkbytemedium, gpsreturnbyte, 8, &H53A6I)
+        CalcCheckCode(checkbytemedium, challengeBytes, 8, &H53A6I)
         Dim es As String = BitConverter.ToString(checkbytemedium)
         Dim int1B As Integer
         Dim int1A As Integer
         int1B = es.IndexOf("1B") '不包含1B字符
         int1A = es.IndexOf("1A") '不包含1A字符
         While int1B <> -1 OrElse int1A <> -1 '不包含则退出循环
-            m_challengeRng.GetBytes(gpsreturnbyte)
+            m_challengeRng.GetBytes(challengeBytes)
             ReDim checkbytemedium(7)
-            CalcCheckCode(checkbytemedium, gpsreturnbyte, 8, &H53A6I)
+            CalcCheckCode(checkbytemedium, challengeBytes, 8, &H53A6I)
             es = BitConverter.ToString(checkbytemedium)
             int1B = es.IndexOf("1B") '不包含1B字符
             int1A = es.IndexOf("1A") '不包含1A字符
         End While
         m_strSecurity9933 = es.Replace("-", "")
 
-        Return gpsreturnbyte
+        Return challengeBytes
     End Function
 
     '发送安全命令
     Public Sub sendSecurityCommand()
         Dim sendresultbyte As Byte()
-        Dim recivebyte As Byte() = genSecurityByte()
-        sendresultbyte = ClsGTVTGPRSTransCommand.getServerToTerminalCommand(m_strVehicleID, ClsGTVTGPRSTransCommand.EnumGTVTGPRSCommand.Sec_Test, recivebyte)
+        Dim challengeBytes As Byte() = genSecurityByte()
+        sendresultbyte = ClsGTVTGPRSTransCommand.getServerToTerminalCommand(m_strVehicleID, ClsGTVTGPRSTransCommand.EnumGTVTGPRSCommand.Sec_Test, challengeBytes)
         SendCommand(sendresultbyte, True, False)
         m_intSend9933Times += 1
         m_bolCheck9933Now = True
@@ -791,8 +752,8 @@ Public Class ClsSocketGTVT
 
     Public Sub sendMT88SecurityCommand()
         Dim sendresultbyte As Byte()
-        Dim recivebyte As Byte() = genSecurityByte()
-        sendresultbyte = ClsMT88GPRSTransCommand.getServerToTerminalCommand(m_strVehicleID, "FF0", recivebyte)
+        Dim challengeBytes As Byte() = genSecurityByte()
+        sendresultbyte = ClsMT88GPRSTransCommand.getServerToTerminalCommand(m_strVehicleID, "FF0", challengeBytes)
         SendCommand(sendresultbyte, True, False)
         m_intSend9933Times += 1
         m_bolCheck9933Now = True

@@ -29,7 +29,7 @@ Public Class Crc16Ccitt
 
             For j As Integer = 0 To 7
                 If ((temp Xor a) And &H8000) <> 0 Then
-                    temp = CUShort(temp << 1) Xor poly
+                    temp = (temp << 1) Xor poly
                 Else
                     temp <<= 1
                 End If
@@ -52,7 +52,7 @@ Public Class Crc16Ccitt
         Dim i As Integer = 0
 
         While i < bytes.Length
-            crc = CUShort(crc << 8) Xor table((CUShort(crc >> 8) Xor CUShort(&HFF And bytes(i))))
+            crc = (crc << 8) Xor table(((crc >> 8) Xor CUShort(&HFF And bytes(i))))
             i += 1
         End While
 

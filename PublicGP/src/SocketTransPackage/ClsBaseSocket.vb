@@ -25,7 +25,7 @@ Public MustInherit Class ClsBaseSocket
     Public Delegate Sub DeleReponseInterval(ByVal objSocket As ClsSocketGTVT, ByVal interval As String)
     Public Delegate Sub DeleTransferData(ByVal buffer As Byte())
     Public Delegate Sub DeleUploadProcess(ByVal objSocket As ClsSocketGTVT, ByVal totallen As Integer, ByVal currentindex As Integer)
-    Public Delegate Sub DeleDeviceInfo(ByVal objSocket As ClsSocketGTVT, ByVal SN As String, ByVal IMEI As String, ByVal fireware As String)
+    Public Delegate Sub DeleDeviceInfo(ByVal objSocket As ClsSocketGTVT, ByVal SN As String, ByVal IMEI As String, ByVal firmware As String)
     Public Sub AddReceiveTime(ByVal seconds As Integer)
         ' Adds seconds to the silence counter; any received data resets it to zero.
         rwlocktimer.AcquireWriterLock(TimeSpan.FromSeconds(10))
