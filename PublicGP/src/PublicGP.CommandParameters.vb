@@ -14,11 +14,6 @@ Imports GMap.NET.WindowsForms.ToolTips
 Partial Public Class PublicGP
     Inherits System.Windows.Forms.Form
 
-#Region "GPRS Attributes"
-
-
-#End Region
-
 #Region "GPRS Control"
 
     ''' <summary>
@@ -240,14 +235,14 @@ Partial Public Class PublicGP
                 Case ClsGTVTGPRSTransCommand.EnumGTVTGPRSCommand.Triggered_Alarms
                     cboCommandParameter.DropDownStyle = ComboBoxStyle.DropDownList
                     Select Case CType(cboDeviceType.SelectedItem, Integer)
-                        Case 0
+                        Case TrackerType.Personal
                             cboCommandParameter.Items.Add("Input1")
                             cboCommandParameter.Items.Add("Input2")
                             cboCommandParameter.Items.Add("Input3")
                             ' The length must equal the number of inputs added above, or selecting
                             ' the last input makes Substring throw.
                             txtCmdParValue2.Text = "000"
-                        Case 1, 3
+                        Case TrackerType.Vehicle, TrackerType.Undefined
                             cboCommandParameter.Items.Add("Input1")
                             cboCommandParameter.Items.Add("Input2")
                             cboCommandParameter.Items.Add("Input3")

@@ -207,16 +207,16 @@ Partial Public Class PublicGP
 
             ' The items must be numeric, because CInt converts the selected item directly.
             Select Case CInt(cboDeviceType.SelectedItem)
-                Case 0 'Personal
+                Case TrackerType.Personal
                     cboCommandList.DataSource = [Enum].GetValues(GetType(ClsGTVTGPRSTransCommand.EnumPersonalGPRSCommand))
                     ' Get_SN_IMEI is selected by default for each device type that has a command
                     ' list.
                     cboCommandList.SelectedItem = ClsGTVTGPRSTransCommand.EnumPersonalGPRSCommand.Get_SN_IMEI
-                Case 1 ''OBD
+                Case TrackerType.Vehicle
                     cboCommandList.DataSource = [Enum].GetValues(GetType(ClsGTVTGPRSTransCommand.EnumVehicleGPRSCommand))
                     cboCommandList.SelectedItem = ClsGTVTGPRSTransCommand.EnumVehicleGPRSCommand.Get_SN_IMEI
-                Case 2 'Vehicle
-                Case 3 'All
+                Case TrackerType.Smartphone
+                Case TrackerType.Undefined
                     cboCommandList.DataSource = [Enum].GetValues(GetType(ClsGTVTGPRSTransCommand.EnumGTVTGPRSCommand))
                     cboCommandList.SelectedItem = ClsGTVTGPRSTransCommand.EnumGTVTGPRSCommand.Get_SN_IMEI
             End Select

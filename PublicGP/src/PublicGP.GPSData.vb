@@ -124,7 +124,7 @@ Partial Public Class PublicGP
                         ' colons only where the current culture uses them. Fractional seconds are
                         ' dropped. The lookup below matches DateAndTime against this text by
                         ' equality.
-                        stmp = CType(_timeData, Date).ToString("yyyy-MM-dd HH:mm:ss")
+                        stmp = _timeData.ToString("yyyy-MM-dd HH:mm:ss")
                         oCommand.Dispose()
                     Catch ex As Exception
                         stmp = ""
@@ -429,7 +429,7 @@ Partial Public Class PublicGP
                         Dim _timeData As Date = oCommand.ExecuteScalar()
                         ' The equality lookup below depends on this text. Fractional seconds are
                         ' dropped, and ':' follows the culture's time separator.
-                        stmp = CType(_timeData, Date).ToString("yyyy-MM-dd HH:mm:ss")
+                        stmp = _timeData.ToString("yyyy-MM-dd HH:mm:ss")
                         oCommand.Dispose()
                     Catch ex As Exception
                         stmp = ""

@@ -27,17 +27,17 @@ Partial Public Class PublicGP
                     AddToGPRSlog(iUnitID, sData, sIP)
                     If eWorkingType = WorkingType.Server Then
                         Try
-                            Dim GMalCommands As ArrayList = New ArrayList
-                            For Each GMTrackerCommand As clsTrackerCommand In alTrackerCommands
-                                If GMTrackerCommand.sUnitID = sUnitID AndAlso Not GMTrackerCommand.bSent Then
-                                    client.BeginSend(GMTrackerCommand.bUnitCommand, GMTrackerCommand.bUnitCommand.Length, ep, AddressOf SendCallback, client)
-                                    GMalCommands.Add(alTrackerCommands.IndexOf(GMTrackerCommand))
+                            Dim alSentIndexes As ArrayList = New ArrayList
+                            For Each trackerCommand As clsTrackerCommand In alTrackerCommands
+                                If trackerCommand.sUnitID = sUnitID AndAlso Not trackerCommand.bSent Then
+                                    client.BeginSend(trackerCommand.bUnitCommand, trackerCommand.bUnitCommand.Length, ep, AddressOf SendCallback, client)
+                                    alSentIndexes.Add(alTrackerCommands.IndexOf(trackerCommand))
                                 End If
                             Next
-                            For Each imTrackCommandIndex As Integer In GMalCommands
-                                alTrackerCommands(imTrackCommandIndex).bSent = True
-                                If alTrackerCommands(imTrackCommandIndex).eCmd = ClsGTVTGPRSTransCommand.EnumGTVTGPRSCommand.Track_by_Interval Then
-                                    alTrackerCommands(imTrackCommandIndex).eCmd = ClsGTVTGPRSTransCommand.EnumGTVTGPRSCommand.Track_by_Interval_Response
+                            For Each iCommandIndex As Integer In alSentIndexes
+                                alTrackerCommands(iCommandIndex).bSent = True
+                                If alTrackerCommands(iCommandIndex).eCmd = ClsGTVTGPRSTransCommand.EnumGTVTGPRSCommand.Track_by_Interval Then
+                                    alTrackerCommands(iCommandIndex).eCmd = ClsGTVTGPRSTransCommand.EnumGTVTGPRSCommand.Track_by_Interval_Response
                                 End If
                             Next
                         Catch ex As Exception
@@ -75,14 +75,14 @@ Partial Public Class PublicGP
 
                 Case ClsGTVTGPRSTransCommand.EnumGTVTGPRSCommand.Alarms
 
-                    Dim iUnitID As Integer = CInt(sUnitID.Replace("-", ""))
+                    Dim iUnitID As Integer = CInt(sUnitID)
 
 
                     Dim iAlarm As Int16 = receiveBytes(13)
                     AddToAlarms(iUnitID, iAlarm)
 
-                    Dim sCommand As String = "&H" & BitConverter.ToString(receiveBytes, 13, 1)
-                    Dim eAlarm As ClsGTVTGPRSTransCommand.EnumAlarm = CInt(sCommand)
+                    Dim sAlarmCode As String = "&H" & BitConverter.ToString(receiveBytes, 13, 1)
+                    Dim eAlarm As ClsGTVTGPRSTransCommand.EnumAlarm = CInt(sAlarmCode)
                     If iUnitID = iActiveConnectionID Then
                         Select Case eAlarm
                             Case ClsGTVTGPRSTransCommand.EnumAlarm.SOSButton_Pressed_Input1_Active

@@ -174,7 +174,6 @@ Partial Public Class PublicGP
     Private Function SendTcp(ByVal strIPaddress As String, ByVal strID As String, ByVal strCommand As String, ByVal strData As String) As Boolean
         ' The payload sent is fixed: a track-by-interval of 60 for strID.
         Dim bGprsCmd As Byte() = ClsGTVTGPRSTransCommand.TrackByInterval(strID, 60)
-        Dim ReceiveBytes(255) As Byte
         Dim tcpClient As New System.Net.Sockets.TcpClient()
 
         Try
@@ -194,9 +193,7 @@ Partial Public Class PublicGP
                 Dim bytesToRead(tcpClient.ReceiveBufferSize) As Byte
                 Dim bytesRead As Integer = networkStream.Read(bytesToRead, 0, tcpClient.ReceiveBufferSize)
 
-                Dim str As String
-                str = System.Text.Encoding.ASCII.GetString(bytesToRead, 0, bytesRead)
-                MsgBox(str)
+                MsgBox(System.Text.Encoding.ASCII.GetString(bytesToRead, 0, bytesRead))
 
                 tcpClient.Close()
 
@@ -222,7 +219,6 @@ Partial Public Class PublicGP
     ''' in SendMessageUDP.
     ''' </summary>
     Public Sub SendCallback(ByVal ar As IAsyncResult)
-        Dim u As System.Net.Sockets.UdpClient = CType(ar.AsyncState, System.Net.Sockets.UdpClient)
 
         messageSent = True
 

@@ -1,10 +1,6 @@
 Partial Public Class PublicGP
     Inherits System.Windows.Forms.Form
 
-#Region "Members"
-
-#End Region
-
 #Region "Receiving info"
 
     ''' <summary>
@@ -47,7 +43,7 @@ Partial Public Class PublicGP
                 ' Only the first six time digits are kept, so "123519.000" becomes "12:35:19" and
                 ' fractions of a second are lost.
                 GPSTimeStr = RawData.GetValue(0).ToString.Substring(0, 2) & ":" & RawData.GetValue(0).ToString.Substring(2, 2) & ":" & RawData.GetValue(0).ToString.Substring(4, 2)
-                GPSlat = toDecimal(RawData.GetValue(2)).ToString  ' From Geometric Coordinates (per GPS) to decimal: dowod=floor(pos/100); setby60=(pos-dowod*100)/60; dec=dowod+setby60;
+                GPSlat = toDecimal(RawData.GetValue(2)).ToString
                 ' ToString uses the current culture. The value is put into the SQL text as a
                 ' number, so the decimal separator must be a dot.
                 GPSlat = GPSlat.Replace(",", ".")
@@ -57,7 +53,6 @@ Partial Public Class PublicGP
                 If RawData.GetValue(5).ToString = "W" Then GPSlong = "-" & GPSlong
                 ' 1 knot is 1.852 km/h, so 10 knots becomes 18.52.
                 Speed = CStr(Double.Parse(CStr(RawData.GetValue(6)), Globalization.CultureInfo.InvariantCulture) * Double.Parse("1.852", Globalization.CultureInfo.InvariantCulture)).Replace(",", ".") ' knots to km per hour convert
-                Speed = Speed.Replace(",", ".")
                 If RawData.GetValue(7).ToString.Length = 0 Then Direction = "0" Else Direction = RawData.GetValue(7).ToString.Replace(",", ".")
                 ' A ddmmyy date becomes 20yy-mm-dd, so "230394" becomes "2094-03-23". Only years
                 ' 2000 to 2099 can be shown.
@@ -165,15 +160,13 @@ Partial Public Class PublicGP
     ''' </summary>
     Private Shared Function toDecimal(ByVal Pos As String) As Double
         'From Geometric Coordinates (per GPS) to decimal: 
-        'dowod=floor(pos/100); 
-        'setby60=(pos-dowod*100)/60; 
-        'dec=dowod+setby60;
+        'degrees=floor(pos/100); 
+        'setby60=(pos-degrees*100)/60; 
+        'dec=degrees+setby60;
         Dim Pos2 As Double = Double.Parse(Pos, Globalization.CultureInfo.InvariantCulture)
-        Dim dowod As Double
-        dowod = Math.Floor(Pos2 / 100)
-        Dim decimalPos As Double
-        decimalPos = Math.Round(dowod + ((Pos2 - (dowod * 100)) / 60), 8)
-        Return decimalPos
+        Dim degrees As Double
+        degrees = Math.Floor(Pos2 / 100)
+        Return Math.Round(degrees + ((Pos2 - (degrees * 100)) / 60), 8)
     End Function
 
     ''' <summary>
@@ -202,13 +195,13 @@ Partial Public Class PublicGP
                     connMySQL.Close()
                 End Try
             Case WorkingType.Server
-                Dim sqLightComm As New System.Data.SQLite.SQLiteCommand
+                Dim sqLiteComm As New System.Data.SQLite.SQLiteCommand
                 Try
-                    sqLightComm.CommandText = "SELECT COUNT(*) FROM GPSlog WHERE Raw LIKE @Raw"
-                    sqLightComm.Parameters.AddWithValue("@Raw", rawData & "%")
-                    sqLightComm.Connection = connSQLite
+                    sqLiteComm.CommandText = "SELECT COUNT(*) FROM GPSlog WHERE Raw LIKE @Raw"
+                    sqLiteComm.Parameters.AddWithValue("@Raw", rawData & "%")
+                    sqLiteComm.Connection = connSQLite
                     connSQLite.Open()
-                    If sqLightComm.ExecuteScalar > 0 Then
+                    If sqLiteComm.ExecuteScalar > 0 Then
                         Return True
                     Else
                         Return False
@@ -241,13 +234,13 @@ Partial Public Class PublicGP
                     connMySQL.Close()
                 End Try
             Case WorkingType.Server
-                Dim sqLightComm As New System.Data.SQLite.SQLiteCommand
+                Dim sqLiteComm As New System.Data.SQLite.SQLiteCommand
                 Try
-                    sqLightComm.CommandText = "INSERT INTO GPSalarms (DateAndTime, UserID, AlarmID) VALUES ('" & Date.UtcNow.ToString("yyyy-MM-dd HH:mm:ss") & "'," & CStr(userID) & "," & CStr(alarm) & ")"
-                    sqLightComm.Connection = connSQLite
+                    sqLiteComm.CommandText = "INSERT INTO GPSalarms (DateAndTime, UserID, AlarmID) VALUES ('" & Date.UtcNow.ToString("yyyy-MM-dd HH:mm:ss") & "'," & CStr(userID) & "," & CStr(alarm) & ")"
+                    sqLiteComm.Connection = connSQLite
                     connSQLite.Open()
-                    sqLightComm.ExecuteNonQuery()
-                    sqLightComm.Dispose()
+                    sqLiteComm.ExecuteNonQuery()
+                    sqLiteComm.Dispose()
                 Catch ex As Exception
                     AddToGPRSinfo("Error:" & ex.Message)
                     ExLogger("PublicGP_AddToAlarms_server", Err, ex)

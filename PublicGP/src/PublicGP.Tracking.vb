@@ -495,9 +495,9 @@ Partial Public Class PublicGP
                         End If
                     Next
 
-                    ' p_GT receives par as Object. The threads are not joined, so the zoom and
-                    ' UpdateMAP below run without waiting for them.
-                    Dim t As New Thread(AddressOf p_GT)
+                    ' UpdateGPSDataThread receives par as Object. The threads are not joined, so the
+                    ' zoom and UpdateMAP below run without waiting for them.
+                    Dim t As New Thread(AddressOf UpdateGPSDataThread)
                     t.Priority = ThreadPriority.Normal
                     t.Start(par)
 
@@ -521,11 +521,11 @@ Partial Public Class PublicGP
     ''' The thread procedure that GPSupdateServer starts for one unit. UpdateGPSData changes the
     ''' overlays and the gauges, so it runs on the form's thread.
     ''' </summary>
-    Private Sub p_GT(ByVal par As Object)
+    Private Sub UpdateGPSDataThread(ByVal par As Object)
         Try
             Me.Invoke(New Action(Of sGPSupdateP)(AddressOf UpdateGPSData), par)
         Catch ex As Exception
-            ExLogger("PublicGP_p_GT", Err, ex)
+            ExLogger("PublicGP_UpdateGPSDataThread", Err, ex)
         End Try
     End Sub
 
