@@ -30,9 +30,9 @@ Public Class PoiEditor
                             .Active = False
                         End If
                         Try
-                            .Image = weburl & "/poi/custom/" & .cID & ".png"
+                            .ImageLocation = weburl & "/poi/custom/" & .cID & ".png"
                         Catch ex As System.Exception
-                            .Image = weburl & "/poi/poi.png"
+                            .ImageLocation = weburl & "/poi/poi.png"
                         End Try
 
                         .PoiName = rdGPSlist.GetValue(1).ToString
@@ -70,7 +70,7 @@ Public Class PoiEditor
         Me.Cursor = Cursors.Default
     End Sub
 
-    Private Sub btnPoiActive_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPoiActive.Click
+    Private Sub btnPoiActive_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPoiActive.Click
         ' Only Yes changes anything; No and Cancel both leave every point as it is.
         Dim msg As MsgBoxResult = MsgBox("Change 'active' type for all selected POI-s to it's contrary?", MsgBoxStyle.Question + MsgBoxStyle.YesNoCancel, "Change POI activity")
         Select Case msg
@@ -166,7 +166,7 @@ Public Class PoiEditor
         SQLCmd.Parameters.AddWithValue("@Name", name)
         ' A decimal comma is turned into a point, so 45,5 is sent as 45.5.
         SQLCmd.Parameters.AddWithValue("@Lat", lat.Replace(",", "."))
-        SQLCmd.Parameters.AddWithValue("@Lng", lng.ToString.Replace(",", "."))
+        SQLCmd.Parameters.AddWithValue("@Lng", lng.Replace(",", "."))
         Try
             connMySQL.Open()
             SQLCmd.ExecuteNonQuery()

@@ -1,7 +1,7 @@
 Public Class PointOfInteres
     Private m_cID As Integer
     Private m_Active As Boolean
-    Private m_Image As String
+    Private m_ImageLocation As String
     Private m_PoiName As String
     Private m_Latitude As Decimal
     Private m_Longitude As Decimal
@@ -34,12 +34,12 @@ Public Class PointOfInteres
         End Set
     End Property
 
-    Public Property Image() As String
+    Public Property ImageLocation() As String
         Get
-            Return m_Image
+            Return m_ImageLocation
         End Get
         Set(ByVal value As String)
-            m_Image = value
+            m_ImageLocation = value
             ' The designer sets WaitOnLoad, so the picture loads before this setter returns.
             pboImage.ImageLocation = value
         End Set

@@ -11,17 +11,7 @@ Imports System.Globalization
 Partial Public Class PublicGP
     Inherits System.Windows.Forms.Form
 
-#Region "Global Variables"
-
-#Region "MySQL connection"
-#End Region
-
-#End Region
-
-#Region "Controls"
-#End Region
-
-#Region "ComboBox POI"
+#Region "Go to"
     Private Sub btnGotoFind_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGotoFind.Click
         If rbGotoPoint.Checked = True Then
             Try
@@ -252,8 +242,7 @@ Partial Public Class PublicGP
 #Region "IP Refresh button"
     Private Sub btnIPrefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnIPrefresh.Click
         Dim myMarkerID As String = CType(TrackBarPlayer.Tag, TrackPlayer).myMarker.Tag
-        Dim mySqlCmd As String = "UPDATE GPSusers SET DeviceIP = @DeviceIP WHERE (ID=@ID)"
-        Dim rUpdate As New MySqlCommand(mySqlCmd, connMySQL)
+        Dim rUpdate As New MySqlCommand("UPDATE GPSusers SET DeviceIP = @DeviceIP WHERE (ID=@ID)", connMySQL)
         rUpdate.Parameters.AddWithValue("@DeviceIP", lblDeviceIP.Text)
         rUpdate.Parameters.AddWithValue("@ID", myMarkerID)
         Try
@@ -402,8 +391,7 @@ Partial Public Class PublicGP
                     myConnectionInfo.Password = myArrDbProperties.GetValue(2).ToString.Substring(9)
                 Case WorkingType.Server
 
-                    Dim mArrSettings As String = modServerSQLite.conn
-                    Dim myArrDbProperties() As String = mArrSettings.Split(";")
+                    Dim myArrDbProperties() As String = modServerSQLite.conn.Split(";")
                     myConnectionInfo.DatabaseName = myArrDbProperties.GetValue(0).ToString.Substring(12)
                     myConnectionInfo.Password = myArrDbProperties.GetValue(1).ToString.Substring(9)
             End Select

@@ -23,8 +23,7 @@ Partial Public Class PublicGP
     Inherits System.Windows.Forms.Form
 
     Dim PGPsettings As New clsSettings
-    Dim isMouseDown As Boolean = False
-    Private readerPlayer As DataTable = New DataTable
+    Private playerTable As DataTable = New DataTable
     Private alTrackerCommands As New List(Of clsTrackerCommand)
     ''' <summary>
     ''' Interval is 60000 ms, one minute. Elapsed fires on a thread-pool thread unless

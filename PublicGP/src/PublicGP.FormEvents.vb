@@ -46,7 +46,7 @@ Partial Public Class PublicGP
 
     Private Sub PublicGP_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Resume Next lets each later release run even if an earlier one throws, for example
-        ' when readerPlayer was never assigned.
+        ' when playerTable was never assigned.
         On Error Resume Next
 
         Me.Cursor = Cursors.AppStarting
@@ -57,7 +57,7 @@ Partial Public Class PublicGP
         NotifyIcon1.Visible = False
 
         'close any public datatable
-        readerPlayer.Dispose()
+        playerTable.Dispose()
 
         'connection
         connMySQL.Dispose() : connMySQL = Nothing
@@ -82,39 +82,32 @@ Partial Public Class PublicGP
                 Case Keys.NumPad4
                     GMapControl1.Offset(-moveStep, 0)
                     UpdateMAP()
-                    Exit Select
                 Case Keys.NumPad6
                     GMapControl1.Offset(moveStep, 0)
                     UpdateMAP()
-                    Exit Select
 
                 Case Keys.NumPad8
                     GMapControl1.Offset(0, -moveStep)
                     UpdateMAP()
-                    Exit Select
 
                 Case Keys.NumPad2
                     GMapControl1.Offset(0, moveStep)
                     UpdateMAP()
-                    Exit Select
                 ' Diagonal keys make two separate single-axis offsets of 22 pixels each before
                 ' one UpdateMAP.
                 Case Keys.NumPad7
                     GMapControl1.Offset(-moveStep, 0)
                     GMapControl1.Offset(0, -moveStep)
                     UpdateMAP()
-                    Exit Select
                 Case Keys.NumPad9
                     GMapControl1.Offset(moveStep, 0)
                     GMapControl1.Offset(0, -moveStep)
                     UpdateMAP()
-                    Exit Select
 
                 Case Keys.NumPad1
                     GMapControl1.Offset(-moveStep, 0)
                     GMapControl1.Offset(0, moveStep)
                     UpdateMAP()
-                    Exit Select
                 Case Keys.NumPad3
                     GMapControl1.Offset(moveStep, 0)
                     GMapControl1.Offset(0, moveStep)
@@ -125,7 +118,6 @@ Partial Public Class PublicGP
 
     Private Sub PublicGP_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
         If GMapControl1.Focused = True Then
-            Dim moveStep As Short = -22
             Select Case e.KeyChar
                 Case "+"c
                     ' The bounds checks keep Value inside Minimum..Maximum. Assigning outside

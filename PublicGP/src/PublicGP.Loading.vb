@@ -8,7 +8,6 @@ Imports GMap.NET.WindowsForms.Markers
 Partial Public Class PublicGP
     Inherits System.Windows.Forms.Form
 
-    'DB connections
     'Course of script
     ''' <summary>
     ''' Web settings load first, then local ones, so local map type and mode take the last word on
@@ -79,12 +78,12 @@ Partial Public Class PublicGP
             If readerLoadSettings.HasRows Then
                 readerLoadSettings.Read()
                 If boolFullRefresh Then
-                    ' The status starts at -1 so a geocoder that never sets it is not read as
+                    ' The status starts at Unknown so a geocoder that never sets it is not read as
                     ' G_GEO_SUCCESS.
-                    Dim x1 As GeoCoderStatusCode = CType(-1, GeoCoderStatusCode)
+                    Dim status As GeoCoderStatusCode = GeoCoderStatusCode.Unknown
                     Try
-                        point = GMap.NET.Singleton(Of GMaps).Instance.GetLatLngFromGeocoder(readerLoadSettings.GetValue(2).ToString, x1)
-                        If x1 = GeoCoderStatusCode.G_GEO_SUCCESS Then
+                        point = GMap.NET.Singleton(Of GMaps).Instance.GetLatLngFromGeocoder(readerLoadSettings.GetValue(2).ToString, status)
+                        If status = GeoCoderStatusCode.G_GEO_SUCCESS Then
                             GMapControl1.Position = point
                         End If
                     Catch ex As Exception
@@ -330,9 +329,9 @@ Partial Public Class PublicGP
                             .Active = False
                         End If
                         Try
-                            .Image = weburl & "/poi/custom/" & .cID & ".png"
+                            .ImageLocation = weburl & "/poi/custom/" & .cID & ".png"
                         Catch ex As Exception
-                            .Image = weburl & "/poi/poi.png"
+                            .ImageLocation = weburl & "/poi/poi.png"
                         End Try
                         .PoiName = rdr.GetValue(1).ToString
                         .Latitude = rdr.GetValue(2)

@@ -25,7 +25,7 @@ Partial Public Class PublicGP
             If sVersion.Length > 0 Then
                 If New Version(sVersion.Trim) > My.Application.Info.Version Then
                     Dim nAnswer As Microsoft.VisualBasic.MsgBoxResult
-                    nAnswer = MsgBox("New version available!" & vbCrLf & "Your version: " & My.Application.Info.Version.ToString & vbCrLf & "Web version: " & sVersion & vbCrLf & vbCrLf & "Would you like to update?", MsgBoxStyle.Question + MsgBoxStyle.OkCancel + MsgBoxStyle.AbortRetryIgnore, "PublicGP update")
+                    nAnswer = MsgBox("New version available!" & vbCrLf & "Your version: " & My.Application.Info.Version.ToString & vbCrLf & "Web version: " & sVersion & vbCrLf & vbCrLf & "Would you like to update?", MsgBoxStyle.Question + MsgBoxStyle.YesNoCancel, "PublicGP update")
                     Select Case nAnswer
                         Case MsgBoxResult.Yes
                             CheckForUpdates()

@@ -18,14 +18,6 @@ Imports System.Math
 Partial Public Class PublicGP
     Inherits System.Windows.Forms.Form
 
-    'mySQL
-
-    'Maps overlays and markers
-
-    '
-    ' Summary:
-    '     Keep current map position if True and wait for user input.
-
     Private Sub cmnuPoiPosition_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuPoiPosition.Click
         ' The Tag of a POI marker holds its PointLatLng. Nothing is looked up while no POI markers
         ' exist.
@@ -77,11 +69,11 @@ Partial Public Class PublicGP
                 Try
                     ' Fill appends to the table, so the rows of an earlier span are removed first.
                     ' If the query fails the table stays empty.
-                    readerPlayer.Clear()
+                    playerTable.Clear()
                     connMySQL.Open()
                     Dim dataAdapter As New MySqlDataAdapter
                     dataAdapter.SelectCommand = command
-                    dataAdapter.Fill(readerPlayer)
+                    dataAdapter.Fill(playerTable)
                     dataAdapter.Dispose()
                     command.Dispose()
                 Catch ex As Exception
@@ -103,12 +95,12 @@ Partial Public Class PublicGP
                 Dim command = New SQLiteCommand(SQLquery, connSQLite)
                 command.Parameters.AddWithValue("@UserID", myTrack.myMarker.Tag)
                 Try
-                    readerPlayer.Clear()
+                    playerTable.Clear()
                     ' Same steps as the MySQL branch, against the SQLite connection.
                     connSQLite.Open()
                     Dim dataAdapter As New SQLiteDataAdapter
                     dataAdapter.SelectCommand = command
-                    dataAdapter.Fill(readerPlayer)
+                    dataAdapter.Fill(playerTable)
                     dataAdapter.Dispose()
                     command.Dispose()
                 Catch ex As Exception
@@ -129,39 +121,39 @@ Partial Public Class PublicGP
         End If
 
         Try
-            If readerPlayer.Rows.Count > 0 Then
+            If playerTable.Rows.Count > 0 Then
                 ' Each item is converted implicitly. A DBNull in any column throws, and the whole
                 ' step is skipped and logged.
-                Dim course As Short = readerPlayer.Rows(TrackBarPlayer.Value - 1).Item(3)
-                Dim Altitude As String = readerPlayer.Rows(TrackBarPlayer.Value - 1).Item(2)
-                Dim speed As String = readerPlayer.Rows(TrackBarPlayer.Value - 1).Item(1)
+                Dim course As Short = playerTable.Rows(TrackBarPlayer.Value - 1).Item(3)
+                Dim Altitude As String = playerTable.Rows(TrackBarPlayer.Value - 1).Item(2)
+                Dim speed As String = playerTable.Rows(TrackBarPlayer.Value - 1).Item(1)
                 ' The log is queried in UTC. A read value of Unspecified kind is treated as UTC by
                 ' ToLocalTime and shown in local time.
-                Dim gpstime As String = CDate(readerPlayer.Rows(TrackBarPlayer.Value - 1).Item(0)).ToLocalTime
-                Dim External_Battery As Decimal = readerPlayer.Rows(TrackBarPlayer.Value - 1).Item(4)
-                Dim Fuel_Level As Integer = readerPlayer.Rows(TrackBarPlayer.Value - 1).Item(5)
-                Dim nHDOP As Decimal = readerPlayer.Rows(TrackBarPlayer.Value - 1).Item(6)
-                Dim CSQ As Short = readerPlayer.Rows(TrackBarPlayer.Value - 1).Item(7)
-                Dim StateOut1 As Short = readerPlayer.Rows(TrackBarPlayer.Value - 1).Item(8)
-                Dim StateOut2 As Short = readerPlayer.Rows(TrackBarPlayer.Value - 1).Item(9)
-                Dim StateIn1 As Short = readerPlayer.Rows(TrackBarPlayer.Value - 1).Item(10)
-                Dim StateIn2 As Short = readerPlayer.Rows(TrackBarPlayer.Value - 1).Item(11)
-                Dim AD3 As Short = readerPlayer.Rows(TrackBarPlayer.Value - 1).Item(12)
-                Dim AD4 As Short = readerPlayer.Rows(TrackBarPlayer.Value - 1).Item(13)
-                Dim AD5 As Short = readerPlayer.Rows(TrackBarPlayer.Value - 1).Item(14)
-                Dim AD6 As Short = readerPlayer.Rows(TrackBarPlayer.Value - 1).Item(15)
-                Dim AD7 As Short = readerPlayer.Rows(TrackBarPlayer.Value - 1).Item(16)
-                Dim AD8 As Short = readerPlayer.Rows(TrackBarPlayer.Value - 1).Item(17)
+                Dim gpstime As String = CDate(playerTable.Rows(TrackBarPlayer.Value - 1).Item(0)).ToLocalTime
+                Dim External_Battery As Decimal = playerTable.Rows(TrackBarPlayer.Value - 1).Item(4)
+                Dim Fuel_Level As Integer = playerTable.Rows(TrackBarPlayer.Value - 1).Item(5)
+                Dim nHDOP As Decimal = playerTable.Rows(TrackBarPlayer.Value - 1).Item(6)
+                Dim CSQ As Short = playerTable.Rows(TrackBarPlayer.Value - 1).Item(7)
+                Dim StateOut1 As Short = playerTable.Rows(TrackBarPlayer.Value - 1).Item(8)
+                Dim StateOut2 As Short = playerTable.Rows(TrackBarPlayer.Value - 1).Item(9)
+                Dim StateIn1 As Short = playerTable.Rows(TrackBarPlayer.Value - 1).Item(10)
+                Dim StateIn2 As Short = playerTable.Rows(TrackBarPlayer.Value - 1).Item(11)
+                Dim AD3 As Short = playerTable.Rows(TrackBarPlayer.Value - 1).Item(12)
+                Dim AD4 As Short = playerTable.Rows(TrackBarPlayer.Value - 1).Item(13)
+                Dim AD5 As Short = playerTable.Rows(TrackBarPlayer.Value - 1).Item(14)
+                Dim AD6 As Short = playerTable.Rows(TrackBarPlayer.Value - 1).Item(15)
+                Dim AD7 As Short = playerTable.Rows(TrackBarPlayer.Value - 1).Item(16)
+                Dim AD8 As Short = playerTable.Rows(TrackBarPlayer.Value - 1).Item(17)
 
                 lblPlayerDateTime.Text = gpstime
                 ' Two decimals, e.g. 45.678 becomes "45.68 km/h".
-                lblPlayerSpeed.Text = Math.Round(readerPlayer.Rows(TrackBarPlayer.Value - 1).Item(1), 2) & " km/h"
+                lblPlayerSpeed.Text = Math.Round(playerTable.Rows(TrackBarPlayer.Value - 1).Item(1), 2) & " km/h"
 
                 lblPlayerLat.Text = myTrack.myMarker.Position.Lat
                 lblPlayerLng.Text = myTrack.myMarker.Position.Lng
-                lblPlayerAlt.Text = readerPlayer.Rows(TrackBarPlayer.Value - 1).Item(2) & " m"
+                lblPlayerAlt.Text = playerTable.Rows(TrackBarPlayer.Value - 1).Item(2) & " m"
 
-                SpeedoMeter1.Value = readerPlayer.Rows(TrackBarPlayer.Value - 1).Item(1)
+                SpeedoMeter1.Value = playerTable.Rows(TrackBarPlayer.Value - 1).Item(1)
                 Compas1.Heading = course
                 ' Int rounds down, so "12.7" gives 12 and "-3.2" gives -4.
                 Compas1.Altitude = Int(Altitude)

@@ -145,9 +145,8 @@ Partial Public Class PublicGP
 
 #End Region
 
-#Region " Player "
+#Region " Period "
 
-    '********  Animate data player
     Private Sub rbPeriodToday_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbPeriodToday.Click
         PeriodSetToday()
     End Sub

@@ -39,7 +39,7 @@ Partial Public Class PublicGP
 
 #End Region
 
-#Region "Controls"
+#Region "Reports menu"
 
 
     Private Sub mnuReportSpeedLog_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuReportSpeedLog.Click
@@ -52,10 +52,10 @@ Partial Public Class PublicGP
             Dim myTableLogonInfo As TableLogOnInfo = New TableLogOnInfo()
             Dim myConnectionInfo As ConnectionInfo = New ConnectionInfo()
             Dim frm As Report = New Report()
-            Dim rpBalance As crSpeeding = New crSpeeding()
+            Dim rpSpeeding As crSpeeding = New crSpeeding()
             Dim sReportFormula As String = ""
 
-            rpBalance.Load()
+            rpSpeeding.Load()
 
             Select Case eWorkingType
                 Case WorkingType.Client
@@ -79,7 +79,7 @@ Partial Public Class PublicGP
 
             ' Every table gets the runtime connection. Otherwise a table keeps the connection
             ' stored in the report file.
-            For Each myTable In rpBalance.Database.Tables
+            For Each myTable In rpSpeeding.Database.Tables
                 myTableLogonInfo = myTable.LogOnInfo
                 myTableLogonInfo.ConnectionInfo = myConnectionInfo
                 myTable.ApplyLogOnInfo(myTableLogonInfo)
@@ -92,14 +92,14 @@ Partial Public Class PublicGP
                 ") AND {GPSlog1.DateAndTime} <= DATETIME(" & CDate(dtpToDate.Value.Date & " " & dtpToTime.Value.ToShortTimeString).ToUniversalTime.ToString("yyyy,MM,dd,HH,mm,ss") & ")"
 
             Try
-                rpBalance.DataDefinition.RecordSelectionFormula = sReportFormula
+                rpSpeeding.DataDefinition.RecordSelectionFormula = sReportFormula
 
-                With rpBalance
+                With rpSpeeding
                     .SetParameterValue("parTitle", "SPEEDING LOG")
                     .SetParameterValue("parSubtitle", "For contact: " & lblDisplayName.Text)
                 End With
 
-                frm.CrystalReportViewer1.ReportSource = rpBalance
+                frm.CrystalReportViewer1.ReportSource = rpSpeeding
                 frm.Text = frm.Text & " - " & Me.Text
                 frm.Show()
             Catch ex As Exception
@@ -119,10 +119,10 @@ Partial Public Class PublicGP
             Dim myTableLogonInfo As TableLogOnInfo = New TableLogOnInfo()
             Dim myConnectionInfo As ConnectionInfo = New ConnectionInfo()
             Dim frm As Report = New Report()
-            Dim rpBalance As crDetailedReport = New crDetailedReport()
+            Dim rpDetailed As crDetailedReport = New crDetailedReport()
             Dim sReportFormula As String = ""
 
-            rpBalance.Load()
+            rpDetailed.Load()
 
             Select Case eWorkingType
                 Case WorkingType.Client
@@ -138,7 +138,7 @@ Partial Public Class PublicGP
                     myConnectionInfo.Password = tmp.GetValue(1).ToString.Substring(9)
             End Select
 
-            For Each myTable In rpBalance.Database.Tables
+            For Each myTable In rpDetailed.Database.Tables
                 myTableLogonInfo = myTable.LogOnInfo
                 myTableLogonInfo.ConnectionInfo = myConnectionInfo
                 myTable.ApplyLogOnInfo(myTableLogonInfo)
@@ -148,14 +148,14 @@ Partial Public Class PublicGP
                 ") AND {GPSlog1.DateAndTime} <= DATETIME(" & CDate(dtpToDate.Value.Date & " " & dtpToTime.Value.ToShortTimeString).ToUniversalTime.ToString("yyyy,MM,dd,HH,mm,ss") & ")"
 
             Try
-                rpBalance.DataDefinition.RecordSelectionFormula = sReportFormula
+                rpDetailed.DataDefinition.RecordSelectionFormula = sReportFormula
 
-                With rpBalance
+                With rpDetailed
                     .SetParameterValue("parTitle", "DETAILED REPORT")
                     .SetParameterValue("parSubtitle", "For contact: " & lblDisplayName.Text)
                 End With
 
-                frm.CrystalReportViewer1.ReportSource = rpBalance
+                frm.CrystalReportViewer1.ReportSource = rpDetailed
                 frm.Text = frm.Text & " - " & Me.Text
                 frm.Show()
             Catch ex As Exception
@@ -204,12 +204,12 @@ Partial Public Class GMapMarkerCircle
     ''' <summary>
     ''' The radius is the distance from p to the given edge point.
     ''' </summary>
-    Sub New(ByVal p As PointLatLng, ByVal distancePoint As PointLatLng, ByVal mainMap__1 As GMapControl, ByVal brush As Brush, ByVal penSize As Integer)
+    Sub New(ByVal p As PointLatLng, ByVal distancePoint As PointLatLng, ByVal mapControl As GMapControl, ByVal brush As Brush, ByVal penSize As Integer)
         MyBase.New(p)
 
         Pen = New Pen(brush, penSize)
         maxDistancePoint = distancePoint
-        MainMap = mainMap__1
+        MainMap = mapControl
     End Sub
 
     Sub New(ByVal p As PointLatLng, ByVal distancePoint As PointLatLng, ByVal mainMap As GMapControl)
@@ -220,11 +220,11 @@ Partial Public Class GMapMarkerCircle
     ''' Only this overload sets Fill. The other constructors leave it False, which gives an outline
     ''' only.
     ''' </summary>
-    Sub New(ByVal p As PointLatLng, ByVal distance As Double, ByVal mainMap__1 As GMapControl, ByVal brush As Brush, ByVal penSize As Integer, ByVal bFill As Boolean)
+    Sub New(ByVal p As PointLatLng, ByVal distance As Double, ByVal mapControl As GMapControl, ByVal brush As Brush, ByVal penSize As Integer, ByVal bFill As Boolean)
         MyBase.New(p)
 
         Pen = New Pen(brush, penSize)
-        MainMap = mainMap__1
+        MainMap = mapControl
         maxDistancePoint = createPointLatLngFromCenterDistance(p, distance)
         Fill = bFill
     End Sub

@@ -193,6 +193,9 @@ Partial Class PublicGP
     Private routeStart As GMap.NET.WindowsForms.GMapMarker
     Private routeEnd As GMap.NET.WindowsForms.GMapMarker
     Private currentPolygon As GMap.NET.WindowsForms.GMapPolygon
+    ''' <summary>
+    ''' Keep current map position if True and wait for user input.
+    ''' </summary>
     Private boolMapKeepPosZ As Boolean
     ''' <summary>
     ''' This timer is declared without WithEvents, so no Handles clause can bind to its Tick. A
@@ -202,8 +205,7 @@ Partial Class PublicGP
     Private tGPSupdate As System.Windows.Forms.Timer
 
     ''' <summary>
-    ''' A field of enum type starts at the enum's zero value until it is assigned. The same holds
-    ''' for iActiveConnectionType.
+    ''' A field of enum type starts at the enum's zero value until it is assigned.
     ''' </summary>
     Private eWorkingType As WorkingType
     Private serverIPendpoint As System.Net.IPEndPoint
@@ -217,6 +219,5 @@ Partial Class PublicGP
     ''' Integer such as 40000 here throws OverflowException rather than wrapping.
     ''' </summary>
     Private iActiveConnectionID As Int16
-    Private iActiveConnectionType As TrackerType
 
 End Class
