@@ -19,7 +19,7 @@ Public Class ContactsEditor
 
         connMySQL = New MySqlConnection(modServerMySQL.conn)
 
-        DrawComboLineColors()
+        LoadLineColors()
 
         LoadGroups()
         ' Runs after LoadGroups so that index 0, "Full list", is already selected.
@@ -137,8 +137,7 @@ Public Class ContactsEditor
         End Try
     End Sub
 
-    Private Sub DrawComboLineColors()
-        Dim colors As New Collections.ArrayList
+    Private Sub LoadLineColors()
         Dim MyColors As Type = GetType(System.Drawing.Color)
         Dim ColorProperty As System.Reflection.PropertyInfo
 
@@ -159,9 +158,7 @@ Public Class ContactsEditor
         If cboGroupEdit.Text.Length = 0 Then Exit Sub
         If lvwContacts.CheckedItems.Count = 0 Then Exit Sub
 
-        ' MsgBoxStyle.OkCancel (1) plus AbortRetryIgnore (2) adds up to 3, the YesNoCancel value,
-        ' so the box shows Yes, No and Cancel. Only Yes goes on. Question adds 32, for 35 in all.
-        Select Case MsgBox("Add all selected contacts into group: " & cboGroupEdit.Text & "?", MsgBoxStyle.Question + MsgBoxStyle.OkCancel + MsgBoxStyle.AbortRetryIgnore, "Contact add into group")
+        Select Case MsgBox("Add all selected contacts into group: " & cboGroupEdit.Text & "?", MsgBoxStyle.Question + MsgBoxStyle.YesNoCancel, "Contact add into group")
             Case MsgBoxResult.Yes
                 Dim lvw As ListViewItem
                 For Each lvw In lvwContacts.CheckedItems
@@ -189,7 +186,7 @@ Public Class ContactsEditor
         If cboGroups.SelectedIndex = 0 Then Exit Sub
         If lvwContacts.CheckedItems.Count = 0 Then Exit Sub
 
-        Select Case MsgBox("Remove all selected contacts from group: " & cboGroups.Text & "?", MsgBoxStyle.Question + MsgBoxStyle.OkCancel + MsgBoxStyle.AbortRetryIgnore, "Contact remove from group")
+        Select Case MsgBox("Remove all selected contacts from group: " & cboGroups.Text & "?", MsgBoxStyle.Question + MsgBoxStyle.YesNoCancel, "Contact remove from group")
             Case MsgBoxResult.Yes
                 Dim lvw As ListViewItem
                 For Each lvw In lvwContacts.CheckedItems
@@ -215,12 +212,12 @@ Public Class ContactsEditor
     Private Sub btnContactLineColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnContactLineColor.Click
         If cboLineColor.Text.Length = 0 Then Exit Sub
         If lvwContacts.CheckedItems.Count = 0 Then Exit Sub
-        Select Case MsgBox("Change all selected contacts line color to: " & cboLineColor.Text & "?", MsgBoxStyle.Question + MsgBoxStyle.OkCancel + MsgBoxStyle.AbortRetryIgnore, "Change line color")
+        Select Case MsgBox("Change all selected contacts line color to: " & cboLineColor.Text & "?", MsgBoxStyle.Question + MsgBoxStyle.YesNoCancel, "Change line color")
             Case MsgBoxResult.Yes
                 Dim lvw As ListViewItem
                 For Each lvw In lvwContacts.CheckedItems
                     ' The colour name comes from the DropDownList, so it is one of the names added
-                    ' by DrawComboLineColors.
+                    ' by LoadLineColors.
                     Dim cmdMySQL As New MySqlCommand("UPDATE GPSconnections SET LineColor = " & "'" & cboLineColor.Text & "'" & " WHERE (UserID = " & PGPsettings.ID & " AND ConnectionID = " & lvw.Tag & ")", connMySQL)
                     Try
                         connMySQL.Open()
@@ -290,8 +287,7 @@ Public Class ContactsEditor
                         ' Timestamps are written in UTC.
                         Dim cmdMySQL As New MySqlCommand("INSERT INTO GPSconnections (DateAndTime,UserID,ConnectionID,Active) VALUES ('" & DateTime.UtcNow.ToString("yyyy-MM-dd HH:mm:ss") & "'," & PGPsettings.ID & "," & userID & ",1)", connMySQL)
                         connMySQL.Open()
-                        If cmdMySQL.ExecuteNonQuery > 0 Then
-                        End If
+                        cmdMySQL.ExecuteNonQuery()
                         cmdMySQL.Dispose()
                     Catch ex As Exception
                     Finally
@@ -306,13 +302,12 @@ Public Class ContactsEditor
                         Select Case accountType
                             ' Active is left to the column default, as for an ordinary user's
                             ' request. The target lists requests only where Active = 0.
-                            Case 1
+                            Case clsSettings.eAccountType.Admin
                                 'ADMIN (ADMIN)
                                 Try
                                     Dim cmdMySQL As New MySqlCommand("INSERT INTO GPSconnections (DateAndTime,UserID,ConnectionID) VALUES ('" & DateTime.UtcNow.ToString("yyyy-MM-dd HH:mm:ss") & "'," & PGPsettings.ID & "," & userID & ")", connMySQL)
                                     connMySQL.Open()
-                                    If cmdMySQL.ExecuteNonQuery > 0 Then
-                                    End If
+                                    cmdMySQL.ExecuteNonQuery()
                                     cmdMySQL.Dispose()
                                 Catch ex As Exception
                                 Finally
@@ -321,13 +316,12 @@ Public Class ContactsEditor
                             ' For AccountID 2 the admin's row is inserted with Active = 1, so no
                             ' approval step follows. An AccountID other than 1 or 2 inserts
                             ' nothing.
-                            Case 2
+                            Case clsSettings.eAccountType.User
                                 'ADMIN (USER)
                                 Try
                                     Dim cmdMySQL As New MySqlCommand("INSERT INTO GPSconnections (DateAndTime,UserID,ConnectionID,Active) VALUES ('" & DateTime.UtcNow.ToString("yyyy-MM-dd HH:mm:ss") & "'," & PGPsettings.ID & "," & userID & ",1)", connMySQL)
                                     connMySQL.Open()
-                                    If cmdMySQL.ExecuteNonQuery > 0 Then
-                                    End If
+                                    cmdMySQL.ExecuteNonQuery()
                                     cmdMySQL.Dispose()
                                 Catch ex As Exception
                                 Finally
@@ -341,8 +335,7 @@ Public Class ContactsEditor
                         Try
                             Dim cmdMySQL As New MySqlCommand("INSERT INTO GPSconnections (DateAndTime,UserID,ConnectionID) VALUES ('" & DateTime.UtcNow.ToString("yyyy-MM-dd HH:mm:ss") & "'," & PGPsettings.ID & "," & userID & ")", connMySQL)
                             connMySQL.Open()
-                            If cmdMySQL.ExecuteNonQuery > 0 Then
-                            End If
+                            cmdMySQL.ExecuteNonQuery()
                             cmdMySQL.Dispose()
                         Catch ex As Exception
                         Finally
@@ -358,9 +351,7 @@ Public Class ContactsEditor
     Private Sub btnContactDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnContactDelete.Click
         'remove directly from connection list or remove connected user
         If lvwContacts.CheckedItems.Count = 0 Then Exit Sub
-        ' Critical (16) plus OkCancel (1) and AbortRetryIgnore (2) gives 19, a Yes/No/Cancel box
-        ' with the stop icon. Only Yes deletes.
-        Select Case MsgBox("Delete all selected contacts permanently?", MsgBoxStyle.Critical + MsgBoxStyle.OkCancel + MsgBoxStyle.AbortRetryIgnore, "Delete contacts")
+        Select Case MsgBox("Delete all selected contacts permanently?", MsgBoxStyle.Critical + MsgBoxStyle.YesNoCancel, "Delete contacts")
             Case MsgBoxResult.Yes
                 Dim lvw As ListViewItem
                 For Each lvw In lvwContacts.CheckedItems
@@ -370,8 +361,7 @@ Public Class ContactsEditor
                         Dim cmdMySQL As New MySqlCommand("DELETE FROM GPSconnections WHERE (ConnectionID = " & PGPsettings.ID & " AND UserID = " & lvw.Tag & ")", connMySQL)
                         Try
                             connMySQL.Open()
-                            If cmdMySQL.ExecuteNonQuery > 0 Then
-                            End If
+                            cmdMySQL.ExecuteNonQuery()
                             cmdMySQL.Dispose()
                         Catch ex As Exception
                         Finally
@@ -384,8 +374,7 @@ Public Class ContactsEditor
                             Dim cmdMySQL As New MySqlCommand("DELETE FROM GPSconnections WHERE (ConnectionID = " & PGPsettings.ID & " AND UserID = " & lvw.Tag & ")", connMySQL)
                             Try
                                 connMySQL.Open()
-                                If cmdMySQL.ExecuteNonQuery > 0 Then
-                                End If
+                                cmdMySQL.ExecuteNonQuery()
                                 cmdMySQL.Dispose()
                             Catch ex As Exception
                             Finally
@@ -398,8 +387,7 @@ Public Class ContactsEditor
                     Dim cmdMySQL1 As New MySqlCommand("DELETE FROM GPSconnections WHERE (UserID = " & PGPsettings.ID & " AND ConnectionID = " & lvw.Tag & ")", connMySQL)
                     Try
                         connMySQL.Open()
-                        If cmdMySQL1.ExecuteNonQuery > 0 Then
-                        End If
+                        cmdMySQL1.ExecuteNonQuery()
                         cmdMySQL1.Dispose()
                     Catch ex As Exception
                     Finally
@@ -415,7 +403,7 @@ Public Class ContactsEditor
     Private Sub btnContactApprove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnContactApprove.Click
         'activate connection
         If lvwRequests.CheckedItems.Count = 0 Then Exit Sub
-        Select Case MsgBox("Confirm all selected contacts as connection?", MsgBoxStyle.Question + MsgBoxStyle.OkCancel + MsgBoxStyle.AbortRetryIgnore, "Connection confirmation")
+        Select Case MsgBox("Confirm all selected contacts as connection?", MsgBoxStyle.Question + MsgBoxStyle.YesNoCancel, "Connection confirmation")
             Case MsgBoxResult.Yes
                 Dim lvw As ListViewItem
                 For Each lvw In lvwRequests.CheckedItems
@@ -441,8 +429,7 @@ Public Class ContactsEditor
                         Try
                             Dim cmdMySQL1 As New MySqlCommand("INSERT INTO GPSconnections (DateAndTime,UserID,ConnectionID,Active) VALUES ('" & DateTime.UtcNow.ToString("yyyy-MM-dd HH:mm:ss") & "'," & PGPsettings.ID & "," & lvw.Tag & ",1)", connMySQL)
                             connMySQL.Open()
-                            If cmdMySQL1.ExecuteNonQuery > 0 Then
-                            End If
+                            cmdMySQL1.ExecuteNonQuery()
                             cmdMySQL1.Dispose()
                         Catch ex As Exception
                         Finally
@@ -457,7 +444,7 @@ Public Class ContactsEditor
     Private Sub btnContactReject_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnContactReject.Click
         'deactivate connection
         If lvwRequests.CheckedItems.Count = 0 Then Exit Sub
-        Select Case MsgBox("Reject all selected contacts as connection?", MsgBoxStyle.Question + MsgBoxStyle.OkCancel + MsgBoxStyle.AbortRetryIgnore, "Connection reject")
+        Select Case MsgBox("Reject all selected contacts as connection?", MsgBoxStyle.Question + MsgBoxStyle.YesNoCancel, "Connection reject")
             Case MsgBoxResult.Yes
                 Dim lvw As ListViewItem
                 For Each lvw In lvwRequests.CheckedItems
@@ -466,8 +453,7 @@ Public Class ContactsEditor
                     Dim cmdMySQL As New MySqlCommand("DELETE FROM GPSconnections WHERE (UserID = " & lvw.Tag & " AND ConnectionID = " & PGPsettings.ID & ")", connMySQL)
                     Try
                         connMySQL.Open()
-                        If cmdMySQL.ExecuteNonQuery > 0 Then
-                        End If
+                        cmdMySQL.ExecuteNonQuery()
                         cmdMySQL.Dispose()
                     Catch ex As Exception
                     Finally
